@@ -1,6 +1,6 @@
-Imports ISH
-Imports ISH.PlugInLib
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.PlugInLib
+Imports TORTERIO.XMLStructure
 Imports DOX.Framework.Core
 
 ''' <summary>
@@ -8,7 +8,7 @@ Imports DOX.Framework.Core
 ''' show errors in a message box and return Nothing or False instead of throwing.
 ''' </summary>
 Public Class DBlayer
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
 
     ''' <summary>
     ''' Doubles single quotes so the value can sit inside a SQL string literal, for example O'Neil
@@ -21,7 +21,7 @@ Public Class DBlayer
         Return value.Replace("'", "''")
     End Function
 
-    Public Shared Function GetDokumentenKategorien(ByVal ds As ISHDataSource, Modulnamen As String, ShowOnlyKategorieKleiner100 As Boolean) As DataTable
+    Public Shared Function GetDokumentenKategorien(ByVal ds As TORTERIODataSource, Modulnamen As String, ShowOnlyKategorieKleiner100 As Boolean) As DataTable
         Try
             Dim strQuery As String = "select distinct category,categoryid,'' as unterscheidung,category + ' (' + catdir + ')' as catbeschreibung" & vbNewLine
             strQuery += ",providedname" & vbNewLine
@@ -47,7 +47,7 @@ Public Class DBlayer
     ''' <summary>
     ''' Funktion liest alle Dokumente über die Rechtestruktur aus
     ''' </summary>
-    Public Shared Function GetAlleDokumenteLiegenschaft(ByVal ds As ISHDataSource, Modulname As String) As DataTable
+    Public Shared Function GetAlleDokumenteLiegenschaft(ByVal ds As TORTERIODataSource, Modulname As String) As DataTable
         Try
             Dim strQuery As String
 
@@ -119,7 +119,7 @@ Public Class DBlayer
         End Try
     End Function
 
-    Public Shared Function GetDokumentkategorienByLiegID(ByVal ds As ISHDataSource, LIEGID As String) As DataTable
+    Public Shared Function GetDokumentkategorienByLiegID(ByVal ds As TORTERIODataSource, LIEGID As String) As DataTable
         Try
             Dim strQuery As String
 
@@ -147,7 +147,7 @@ Public Class DBlayer
         End Try
     End Function
 
-    Public Shared Function GetDokumentenWord(ByVal ds As ISHDataSource, KategorieID As Integer) As DataTable
+    Public Shared Function GetDokumentenWord(ByVal ds As TORTERIODataSource, KategorieID As Integer) As DataTable
         Try
             Dim strQuery As String
 
@@ -168,7 +168,7 @@ Public Class DBlayer
         End Try
     End Function
 
-    Public Shared Function GetAlleDokumente(ByVal ds As ISHDataSource, moduleNamesSqlIn As String, ShowAuchInaktiveDok As Boolean, Schlagwort As String, Dokumentenart As String) As DataTable
+    Public Shared Function GetAlleDokumente(ByVal ds As TORTERIODataSource, moduleNamesSqlIn As String, ShowAuchInaktiveDok As Boolean, Schlagwort As String, Dokumentenart As String) As DataTable
         Try
             Dim strReichIn As String = ""
             If DOX.Framework.Core.Infrastructure.AppSpaces IsNot Nothing Then
@@ -407,7 +407,7 @@ Public Class DBlayer
                         Dim secAccessBlocked = True
                         Dim arrstrLiegID As String() = dr("liegids").ToString.TrimEnd(CChar(",")).Split(CChar(",")) 'Arrayliegids
                         For Each LiegID In arrstrLiegID
-                            Dim prvLiegProject As LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicyProjectDependend(
+                            Dim prvLiegProject As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(
                                             "Personaldatenverwaltung", LiegID)
                             'Wenn ein Rückgabewert vorhanden ist und das Lesen gestattet ist
                             If prvLiegProject IsNot Nothing AndAlso prvLiegProject.AllowRead Then
@@ -444,7 +444,7 @@ Public Class DBlayer
         Return Nothing
     End Function
 
-    Public Shared Function GetModulRechteUser(ByVal ds As ISHDataSource) As DataTable
+    Public Shared Function GetModulRechteUser(ByVal ds As TORTERIODataSource) As DataTable
         Try
             Dim strQuery As String
 
@@ -457,7 +457,7 @@ Public Class DBlayer
             For Each dr As DataRow In dt.Rows
                 ' Each provider name stands for one module. The row stays only if the inherited
                 ' policy allows reading.
-                Dim prvProject As LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicy(CStr(dr("ProvidedName")))
+                Dim prvProject As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy(CStr(dr("ProvidedName")))
                 'Wenn das Lesen nicht gestattet ist
                 If Not prvProject.AllowRead Then
                     alDokLoeschen.Add(dr)
@@ -474,22 +474,22 @@ Public Class DBlayer
         End Try
     End Function
 
-    Public Shared Sub UploadDokument(dr As DataRow, plugin As PlugInManager, ByVal ds As ISHDataSource, SourceFile As String)
+    Public Shared Sub UploadDokument(dr As DataRow, plugin As PlugInManager, ByVal ds As TORTERIODataSource, SourceFile As String)
         Try
             Dim intUserID As Integer = PlugInManager.Instance.SecurityProvider.CurrentUser.ID
 
-            Dim itemDoc As ISH.BLL.Documents.Document = ISH.BLL.FMDocuments.SelectDocument(ds, CInt(dr("id")))
+            Dim itemDoc As TORTERIO.BLL.Documents.Document = TORTERIO.BLL.FMDocuments.SelectDocument(ds, CInt(dr("id")))
             itemDoc.SourceFile = SourceFile
-            itemDoc.DataType = ISH.BLL.Documents.DocumentHelper.DocumentDataType.File
+            itemDoc.DataType = TORTERIO.BLL.Documents.DocumentHelper.DocumentDataType.File
             ' Errors are logged and not rethrown, so the caller gets no sign that the upload
             ' failed.
-            ISH.BLL.Documents.DocumentHelper.UpdateDocumentFileOrContent(itemDoc, ds)
+            TORTERIO.BLL.Documents.DocumentHelper.UpdateDocumentFileOrContent(itemDoc, ds)
         Catch ex As Exception
             LogHandler.ShowError(GetType(DBlayer), "Fehler beim Upload der Dokumente " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 
-    Public Shared Function GetAlleNormen(ByVal ds As ISHDataSource) As DataTable
+    Public Shared Function GetAlleNormen(ByVal ds As TORTERIODataSource) As DataTable
         Try
             Dim strQuery As String
 
@@ -517,7 +517,7 @@ Public Class DBlayer
         End Try
     End Function
 
-    Public Shared Function DeleteNorm(ByVal ds As ISHDataSource, NormAutoid As Integer) As Boolean
+    Public Shared Function DeleteNorm(ByVal ds As TORTERIODataSource, NormAutoid As Integer) As Boolean
         Try
             Dim strQuery As String
 
@@ -532,10 +532,10 @@ Public Class DBlayer
         End Try
     End Function
 
-    Public Shared Sub UpdateNormen(ByVal ds As ISHDataSource, dr As DataRow)
+    Public Shared Sub UpdateNormen(ByVal ds As TORTERIODataSource, dr As DataRow)
         Try
 
-            Dim insUp As New ISH.BLL.InsertUpateManager(ds, "T_DOC_NORM")
+            Dim insUp As New TORTERIO.BLL.InsertUpateManager(ds, "T_DOC_NORM")
 
             insUp.AddDataParameter("Norm", dr("norm"))
             insUp.AddDataParameter("code", dr("Code"))
@@ -554,7 +554,7 @@ Public Class DBlayer
             insUp.AddDataParameter("Archiv", dr("Archiv"))
             insUp.AddDataParameter("zusatz", dr("Zusatz"))
             insUp.AddDataParameter("Datei", dr("Datei"))
-            insUp.AddDataParameter("chuid", LROOESecurityProvider.CurrentUser.ID)
+            insUp.AddDataParameter("chuid", DRARALIOSecurityProvider.CurrentUser.ID)
             insUp.AddDataParameter("chdat", Now)
 
             ' Only the row with this autoid is changed. chuid and chdat record the current user
@@ -566,13 +566,13 @@ Public Class DBlayer
         End Try
     End Sub
 
-    Public Shared Function InsertNorm(ByVal ds As ISHDataSource, Norm As String) As Boolean
+    Public Shared Function InsertNorm(ByVal ds As TORTERIODataSource, Norm As String) As Boolean
         Try
             ' Only Norm and the creation stamp are set; all other columns are left to the
             ' database.
-            Dim insUp As New ISH.BLL.InsertUpateManager(ds, "T_DOC_NORM")
+            Dim insUp As New TORTERIO.BLL.InsertUpateManager(ds, "T_DOC_NORM")
             insUp.AddDataParameter("Norm", Norm)
-            insUp.AddDataParameter("cruid", LROOESecurityProvider.CurrentUser.ID)
+            insUp.AddDataParameter("cruid", DRARALIOSecurityProvider.CurrentUser.ID)
             insUp.AddDataParameter("crdat", Now)
             insUp.PerformInsert()
 

@@ -1,7 +1,7 @@
 Imports System.IO
-Imports GarlaRen.ISH
-Imports GarlaRen.ISH.BLL
-Imports GarlaRen.ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.BLL
+Imports TORTERIO.XMLStructure
 
 Public Class FDocumentBackup
 
@@ -12,13 +12,13 @@ Public Class FDocumentBackup
     ''' </summary>
     Property pDocIDs As String = ""
 
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
 
     ''' <summary>
     ''' The Start button is enabled here with a default target folder, so a backup can run without
     ''' picking a folder.
     ''' </summary>
-    Sub New(ds As ISHDataSource)
+    Sub New(ds As TORTERIODataSource)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()

@@ -1,7 +1,7 @@
 Imports TORTERIO
 Imports TORTERIO.BLL
 Imports TORTERIO.BLL.MFact
-Imports TORTERIO.BLL.LROOE
+Imports TORTERIO.BLL.DRARALIO
 Imports GarlaRen.ucDocControl
 Imports System.Linq
 Imports Secure.Interface
@@ -55,7 +55,7 @@ Partial Public Class ucDocControl
     ''' column headed AZ, bound to field AZ, 100 pixels wide.
     ''' </summary>
     Public Sub New(ds As TORTERIO.XMLStructure.TORTERIODataSource, pluginm As TORTERIO.PlugInLib.PlugInManager, EnumMod As EnumModulDocUebersicht)
-        m_ReportWindows = New Dictionary(Of Guid, TORTERIO.BLL.LROOE.FReports)
+        m_ReportWindows = New Dictionary(Of Guid, TORTERIO.BLL.DRARALIO.FReports)
         isDateFilterActive = True
         m_RowfilterTree = ""
         m_selDocuments = New List(Of Integer)
@@ -65,8 +65,8 @@ Partial Public Class ucDocControl
         InitializeComponent()
         m_PluginManager = pluginm
         m_EnumMod = EnumMod
-        m_SecPolicy = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedName)
-        m_SecPolicyNorm = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedNameNorm)
+        m_SecPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedName)
+        m_SecPolicyNorm = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedNameNorm)
         m_ds = TORTERIO.XMLStructure.XMLProject.ActiveProject.GetDataSource(My.Settings.DataSource)
         cmdAddDok.Enabled = True
         dgDokumente.AutoGenerateColumns = False
@@ -190,7 +190,7 @@ Partial Public Class ucDocControl
                         If row("LIEGID").ToString() = String.Empty Then
                             toRemove.Add(row)
                         Else
-                            Dim policy As LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, row("LIEGID").ToString())
+                            Dim policy As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, row("LIEGID").ToString())
                             If Not policy.AllowRead Then toRemove.Add(row)
                         End If
                     Catch ex As Exception

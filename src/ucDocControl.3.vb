@@ -16,7 +16,7 @@ Imports TORTERIO.RKVView.CommonUIControls.Tools
 Imports TORTERIO.RKVView.BLL
 Imports TORTERIO.PropertyService
 Imports OfficeOpenXml
-Imports TORTERIO.RKVView.BLL.DBLayer
+Imports GarlaRen.DBlayer
 Imports TORTERIO.BLL
 Imports System.Linq
 

@@ -10,7 +10,8 @@ Imports TORTERIO.BLL.DRARALIO
 Imports System.IO
 Imports OfficeOpenXml
 Imports TORTERIO.BLL.Documents
-Imports DRARALIOSecure
+Imports GarlaRen.DBlayer
+Imports DRARALIOSecure = TORTERIO.BLL.DRARALIO
 
 
 Partial Public Class ucDocControl
@@ -96,7 +97,7 @@ Partial Public Class ucDocControl
         Try
             Dim x As New FNormen(m_ds, m_SecPolicyNorm, m_PluginManager)
             x.StartPosition = FormStartPosition.CenterParent
-            x.Icon = convBMPtoICO(My.Resources.Logo_oenorm, My.Resources.Logo_oenorm.Size)
+            x.Icon = convBMPtoICO(My.Resources.PlugInIcon, My.Resources.PlugInIcon.Size)
 
             x.ShowDialog()
         Catch ex As Exception
@@ -293,7 +294,7 @@ Partial Public Class ucDocControl
 
     Private Sub cmnuKatEdit_Click(sender As Object, e As System.EventArgs) Handles cmnuKatEdit.Click
         Try
-            Dim kat As New FDocKategorieEdit(m_ds)
+            Dim kat As New FKatEdit(m_ds)
             kat.StartPosition = FormStartPosition.CenterParent
             kat.ShowDialog()
         Catch ex As Exception
