@@ -306,7 +306,7 @@ Partial Public Class ucDocControl
                 Next
 
                 For Each node As TreeNode In lista
-                    trv1.Nodes.Remove(node)
+                    node.Remove()
                 Next
 
                 Dim stop_ As DateTime = Now

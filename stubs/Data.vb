@@ -49,6 +49,20 @@ Namespace TORTERIO.XMLStructure
             Using cmd As SqliteCommand = CreateCommand(sql, timeout, values), da As New SqliteDataAdapter(cmd)
                 da.Fill(dt)
             End Using
+            ' A computed column whose first value is NULL (or that has no rows) comes back untyped;
+            ' SQL Server would type it, so it becomes text, as computed columns here are.
+            For Each col As DataColumn In dt.Columns.Cast(Of DataColumn).Where(Function(c) c.DataType Is GetType(Object)).ToList
+                Dim cells As List(Of Object) = dt.Rows.Cast(Of DataRow).Select(Function(r) r(col)).ToList
+                Dim typed As New DataColumn(col.ColumnName, GetType(String))
+                Dim ordinal As Integer = col.Ordinal
+                dt.Columns.Remove(col)
+                dt.Columns.Add(typed)
+                typed.SetOrdinal(ordinal)
+                For i As Integer = 0 To cells.Count - 1
+                    dt.Rows(i)(typed) = If(IsDBNull(cells(i)), DBNull.Value, CObj(Convert.ToString(cells(i), CultureInfo.InvariantCulture)))
+                Next
+            Next
+            dt.AcceptChanges()
             Return dt
         End Function
 
