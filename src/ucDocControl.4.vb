@@ -152,11 +152,11 @@ Partial Public Class ucDocControl
 
                     myView = CType(Me.dgDokumente.DataSource, DataTable).DefaultView
                     ' A keyword node reads wirtschaftskoerper from the grandparent's Tag row and
-                    ' the category from the parent's Tag row. The object type again comes from the
-                    ' great-grandparent's text.
-                    myView.RowFilter = "objekttyp='" & myNode.Parent.Parent.Parent.Text & "' and wirtschaftskoerper='" & myNode.Parent.Parent.Tag("wirtschaftskoerper") & "' and category='" & myNode.Parent.Tag("category") & "' and word='" & myDirRow("word") & "'  and categoryid='" & myDirRow("categoryid") & "'"
+                    ' the category from the parent's Tag row. The object type comes from the
+                    ' text of the object type node, four levels up.
+                    myView.RowFilter = "objekttyp='" & myNode.Parent.Parent.Parent.Parent.Text & "' and wirtschaftskoerper='" & myNode.Parent.Parent.Tag("wirtschaftskoerper") & "' and category='" & myNode.Parent.Tag("category") & "' and word='" & myDirRow("word") & "'  and categoryid='" & myDirRow("categoryid") & "'"
                     lbAnzahl.Text = "Anzahl: " & myView.Count
-                    tbFilter.ManualFilter = "objekttyp='" & myNode.Parent.Parent.Parent.Text & "' and wirtschaftskoerper='" & myNode.Parent.Parent.Tag("wirtschaftskoerper") & "' and category='" & myNode.Parent.Tag("category") & "' and word='" & myDirRow("word") & "'  and categoryid='" & myDirRow("categoryid") & "'"
+                    tbFilter.ManualFilter = "objekttyp='" & myNode.Parent.Parent.Parent.Parent.Text & "' and wirtschaftskoerper='" & myNode.Parent.Parent.Tag("wirtschaftskoerper") & "' and category='" & myNode.Parent.Tag("category") & "' and word='" & myDirRow("word") & "'  and categoryid='" & myDirRow("categoryid") & "'"
                     m_RowfilterTree = myView.RowFilter
                     Application.DoEvents()
                 End If

@@ -32,6 +32,32 @@ Namespace TORTERIO
     Public Class TORTERIO_DataGridView
         Inherits DataGridView
         Public Property Theme As TORTERIO_Theming.Themes.DefaultTheme
+
+        ''' <summary>Column names are found regardless of case, as on .NET (Mono compares them by case).</summary>
+        Public Shadows ReadOnly Property Columns As TORTERIO_ColumnCollection
+            Get
+                Return CType(MyBase.Columns, TORTERIO_ColumnCollection)
+            End Get
+        End Property
+
+        Protected Overrides Function CreateColumnsInstance() As DataGridViewColumnCollection
+            Return New TORTERIO_ColumnCollection(Me)
+        End Function
+    End Class
+
+    Public Class TORTERIO_ColumnCollection
+        Inherits DataGridViewColumnCollection
+        Public Sub New(grid As DataGridView)
+            MyBase.New(grid)
+        End Sub
+        Default Public Overloads ReadOnly Property Item(columnName As String) As DataGridViewColumn
+            Get
+                Return Cast(Of DataGridViewColumn).FirstOrDefault(Function(c) String.Equals(c.Name, columnName, StringComparison.OrdinalIgnoreCase))
+            End Get
+        End Property
+        Public Overloads Function Contains(columnName As String) As Boolean
+            Return Item(columnName) IsNot Nothing
+        End Function
     End Class
 
     Public Class TORTERIO_TreeView

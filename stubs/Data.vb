@@ -44,24 +44,33 @@ Namespace TORTERIO.XMLStructure
             Return Execute(sql, 30, values)
         End Function
 
+        ''' <summary>Reads the result into a table of writable columns. A computed column with no type (its
+        ''' first value NULL, or no rows) becomes text, as SQL Server would type it. The columns are named in
+        ''' lower case: SQL Server names them as the query writes them, SQLite as the table does, and
+        ''' Mono's DataTable.Merge compares names by case.</summary>
         Private Function Fill(sql As String, timeout As Integer, values() As Object) As DataTable
             Dim dt As New DataTable
-            Using cmd As SqliteCommand = CreateCommand(sql, timeout, values), da As New SqliteDataAdapter(cmd)
-                da.Fill(dt)
-            End Using
-            ' A computed column whose first value is NULL (or that has no rows) comes back untyped;
-            ' SQL Server would type it, so it becomes text, as computed columns here are.
-            For Each col As DataColumn In dt.Columns.Cast(Of DataColumn).Where(Function(c) c.DataType Is GetType(Object)).ToList
-                Dim cells As List(Of Object) = dt.Rows.Cast(Of DataRow).Select(Function(r) r(col)).ToList
-                Dim typed As New DataColumn(col.ColumnName, GetType(String))
-                Dim ordinal As Integer = col.Ordinal
-                dt.Columns.Remove(col)
-                dt.Columns.Add(typed)
-                typed.SetOrdinal(ordinal)
-                For i As Integer = 0 To cells.Count - 1
-                    dt.Rows(i)(typed) = If(IsDBNull(cells(i)), DBNull.Value, CObj(Convert.ToString(cells(i), CultureInfo.InvariantCulture)))
+            Using cmd As SqliteCommand = CreateCommand(sql, timeout, values), reader As SqliteDataReader = cmd.ExecuteReader()
+                For i As Integer = 0 To reader.FieldCount - 1
+                    Dim name As String = reader.GetName(i).ToLowerInvariant
+                    Dim unique As String = name
+                    Dim n As Integer = 0
+                    While dt.Columns.Contains(unique)
+                        n += 1
+                        unique = name & n
+                    End While
+                    Dim type As Type = reader.GetFieldType(i)
+                    dt.Columns.Add(unique, If(type Is GetType(Object), GetType(String), type))
                 Next
-            Next
+                While reader.Read()
+                    Dim row(reader.FieldCount - 1) As Object
+                    For i As Integer = 0 To reader.FieldCount - 1
+                        Dim v As Object = reader.GetValue(i)
+                        row(i) = If(IsDBNull(v) OrElse dt.Columns(i).DataType.IsInstanceOfType(v), v, Convert.ChangeType(v, dt.Columns(i).DataType, CultureInfo.InvariantCulture))
+                    Next
+                    dt.Rows.Add(row)
+                End While
+            End Using
             dt.AcceptChanges()
             Return dt
         End Function

@@ -27,8 +27,14 @@ Public MustInherit Class HostFixture
     End Sub
 
     <TearDown>
-    Public Sub CloseForms()
+    Public Sub StopWatching()
+        CloseForms()
         m_Watcher.Stop()
+        ' DocMain listens to the shared session event from its constructor on; a new test starts without the old listeners.
+        GetType(SessionService).GetField("SessionValueChangedEvent", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, Nothing)
+    End Sub
+
+    Protected Sub CloseForms()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             f.Close()
         Next

@@ -14,12 +14,14 @@ Public Module Runner
             Dim name As String = test.t.Name & "." & test.m.Name
             Dim fixture As Object = Activator.CreateInstance(test.t)
             Try
-                Try
-                    Call (From m In test.t.GetMethods Where m.GetCustomAttributes(GetType(SetUpAttribute), True).Any).ToList.ForEach(Sub(m) m.Invoke(fixture, Nothing))
-                    test.m.Invoke(fixture, Nothing)
-                Finally
-                    Call (From m In test.t.GetMethods Where m.GetCustomAttributes(GetType(TearDownAttribute), True).Any).ToList.ForEach(Sub(m) m.Invoke(fixture, Nothing))
-                End Try
+                Using New NUnit.Framework.Internal.TestExecutionContext.IsolatedContext
+                    Try
+                        Call (From m In test.t.GetMethods Where m.GetCustomAttributes(GetType(SetUpAttribute), True).Any).ToList.ForEach(Sub(m) m.Invoke(fixture, Nothing))
+                        test.m.Invoke(fixture, Nothing)
+                    Finally
+                        Call (From m In test.t.GetMethods Where m.GetCustomAttributes(GetType(TearDownAttribute), True).Any).ToList.ForEach(Sub(m) m.Invoke(fixture, Nothing))
+                    End Try
+                End Using
                 passed += 1
                 Console.WriteLine("PASS " & name)
             Catch ex As TargetInvocationException
