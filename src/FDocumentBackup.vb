@@ -81,7 +81,7 @@ Public Class FDocumentBackup
             For Each dr As DataRow In dt.Rows
                 counter += 1
                 If chkAnzahl.Checked = True Then
-                    If counter = CDbl(nupdown.Value.ToString) Then
+                    If counter > CDbl(nupdown.Value.ToString) Then
                         Exit For
                     End If
                 End If

@@ -351,7 +351,9 @@ Namespace TORTERIO.BLL.DRARALIO
             End Set
         End Property
 
+        ''' <summary>Loads the documents again; texts edited so far are saved first.</summary>
         Private Sub LoadDocs()
+            If m_dt IsNot Nothing Then SaveTexts()
             m_dt = m_ds.RunQuery("select ext.docid, ext.bezeichnung, ext.firmenid, ext.schlagwoerter, ext.schlagwoerter2 from T_DOC_EXT ext inner join ixDoc ix on ix.id = ext.docid " &
                                  "where ext.rkv_id = @p0 and ext.categoryid = @p1 and ext.wid = @p2 order by ext.docid", m_Key, m_Category, m_Word)
             dgDocs.DataSource = m_dt
@@ -396,14 +398,20 @@ Namespace TORTERIO.BLL.DRARALIO
         End Sub
 
         Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+            SaveTexts()
+            DialogResult = DialogResult.OK
+        End Sub
+
+        Private Sub SaveTexts()
             dgDocs.EndEdit()
+            dgDocs.BindingContext(m_dt).EndCurrentEdit()
             For Each r As DataRow In m_dt.Rows
                 If r.RowState = DataRowState.Modified Then
                     m_ds.ExcecuteNonQuery("update T_DOC_EXT set bezeichnung = @p0, firmenid = @p1, schlagwoerter = @p2, schlagwoerter2 = @p3 where docid = @p4",
                                           r("bezeichnung"), r("firmenid"), r("schlagwoerter"), r("schlagwoerter2"), r("docid"))
                 End If
             Next
-            DialogResult = DialogResult.OK
+            m_dt.AcceptChanges()
         End Sub
     End Class
 End Namespace

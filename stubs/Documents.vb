@@ -33,8 +33,8 @@ Namespace TORTERIO.BLL.Documents
         ''' <summary>Categories the property tree leaves out of the list ("-1": none).</summary>
         Public Shared Property ExcludedCatIdsString As String = "-1"
 
-        ''' <summary>How the host opens a file: with the program the desktop gives its type.</summary>
-        Public Shared Property Opener As Action(Of String) = Sub(file) Process.Start(file)
+        ''' <summary>How the host opens a file: with the program the desktop gives its type (xdg-open on Linux).</summary>
+        Public Shared Property Opener As Action(Of String) = Sub(file) Process.Start(If(Environment.OSVersion.Platform = PlatformID.Unix, "xdg-open", file), If(Environment.OSVersion.Platform = PlatformID.Unix,  & file & , ""))
 
         ''' <summary>The document's file, or Nothing where neither candidate exists.</summary>
         Public Shared Function FindFile(ds As TORTERIODataSource, docID As Integer) As String

@@ -108,6 +108,19 @@ Public MustInherit Class HostFixture
         m_Answers.Enqueue(result)
     End Sub
 
+    ''' <summary>Answers a folder dialog with this folder.</summary>
+    Protected Sub ChooseFolder(dialog As Form, folder As String)
+        dialog.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+        Dim owner As Object = dialog.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+        GetType(FolderBrowserDialog).GetField("selectedPath", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(owner, folder)
+    End Sub
+
+    ''' <summary>Answers a file dialog with this file.</summary>
+    Protected Sub ChooseFile(dialog As Form, file As String)
+        dialog.Controls.OfType(Of ComboBox).First(Function(c) c.Text = "").Text = file
+        dialog.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+    End Sub
+
     Protected Function OpenForm(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T).LastOrDefault
     End Function
@@ -120,8 +133,12 @@ Public MustInherit Class HostFixture
                 Messages.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = If(m_Answers.Count > 0, m_Answers.Dequeue, DialogResult.Yes)
             ElseIf m_Handlers.Count > 0 AndAlso m_Handlers.Peek.Key.IsInstanceOfType(f) Then
-                m_Handlers.Dequeue.Value.Invoke(f)
-                If f.Visible Then f.Close()
+                ' Run after this tick, so that the timer can answer the dialogs the action opens.
+                Dim action As Action(Of Form) = m_Handlers.Dequeue.Value
+                f.BeginInvoke(New MethodInvoker(Sub()
+                                                    action(f)
+                                                    If f.Visible Then f.Close()
+                                                End Sub))
             Else
                 f.Close()
             End If

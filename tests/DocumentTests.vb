@@ -1,0 +1,139 @@
+<TestFixture>
+Public Class DocumentTests
+    Inherits HostFixture
+
+    Private Sub Documents()
+        Rights("Dokumentenmanagement", True, True, 10)
+        Category(10, "Verträge", "Wartung")
+        Document(1, 10, "100001", "Wartungsvertrag", content:="Vertrag")
+        Document(2, 10, "100001", "Prüfbericht", content:="Bericht")
+        Start()
+    End Sub
+
+    Private Sub ClickCell(column As String, docID As Integer)
+        Dim row As DataGridViewRow = Uc.dgDokumente.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, DataRowView)("docid").ToString = CStr(docID))
+        Uc.dgDokumenteClickCell(Uc.dgDokumente, New DataGridViewCellEventArgs(Uc.dgDokumente.Columns(column).Index, row.Index))
+    End Sub
+
+    Private Sub Tick(docID As Integer)
+        Uc.dgDokumente.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, DataRowView)("docid").ToString = CStr(docID)).Cells("colChk").Value = True
+        ClickCell("colChk", docID)
+    End Sub
+
+    <Test>
+    Public Sub NameLinkOpensTheFile()
+        Documents()
+        Dim opened As String = Nothing
+        TORTERIO.BLL.Documents.DocumentHelper.Opener = Sub(f) opened = f
+        ClickCell("colDocName", 2)
+        Assert.AreEqual("Bericht", File.ReadAllText(opened))
+    End Sub
+
+    <Test>
+    Public Sub EditMergesChangedNewAndRemovedDocuments()
+        Documents()
+        Dim upload As String = Path.Combine(Folder, "neu.txt")
+        File.WriteAllText(upload, "neu")
+        OnDialog(Of TORTERIO.BLL.DRARALIO.FDoc)(
+            Sub(f)
+                f.UploadFile(upload)
+                f.dgDocs.Rows(0).Cells("colBezeichnung").Value = "Wartungsvertrag 2027"
+                f.dgDocs.Rows.Cast(Of DataGridViewRow).Where(Function(r) CInt(r.Cells("colDocID").Value) = 2).ToList.ForEach(
+                    Sub(r) f.dgDocs.GetType.GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.dgDocs, {New DataGridViewCellEventArgs(f.dgDocs.Columns("colEntfernen").Index, r.Index)}))
+                f.cmdOK.PerformClick()
+            End Sub)
+        ClickCell("colEdit", 1)
+        CollectionAssert.AreEquivalent({"Wartungsvertrag 2027", "neu"}, GridRows(Uc.dgDokumente, "bezeichnung"))
+    End Sub
+
+    <Test>
+    Public Sub TickAllAndNone()
+        Documents()
+        Tick(2)
+        CollectionAssert.AreEqual({2}, Uc.SelDocuments)
+        Uc.cmnuAlle.PerformClick()
+        CollectionAssert.AreEquivalent({1, 2}, Uc.SelDocuments)
+        Uc.cmnuKeine.PerformClick()
+        CollectionAssert.IsEmpty(Uc.SelDocuments)
+        Assert.IsFalse(Uc.dgDokumente.Rows.Cast(Of DataGridViewRow).Any(Function(r) CBool(r.Cells("colCHK").Value)))
+    End Sub
+
+    <Test>
+    Public Sub SaveTickedDocumentsToAFolder()
+        Documents()
+        Uc.cmnuSelDokSpeichern.PerformClick()
+        Assert.AreEqual("Es sind keine Dokumente zum Speichern ausgewählt", Messages.Last)
+        Dim target As String = Directory.CreateDirectory(Path.Combine(Folder, "ziel")).FullName
+        Tick(2)
+        OnDialog(Of Form)(Sub(d) ChooseFolder(d, target))
+        Uc.cmnuSelDokSpeichern.PerformClick()
+        CollectionAssert.AreEqual({"doc2.txt"}, Directory.GetFiles(target).Select(Function(f) Path.GetFileName(f)))
+    End Sub
+
+    <Test>
+    Public Sub FilesGoIntoTheDatabaseAndMissingOnesAreListed()
+        Documents()
+        File.Delete(Path.Combine(Folder, "docs", "doc2.txt"))
+        Answer(DialogResult.Yes)
+        Answer(DialogResult.No)
+        Uc.cmnuSelDokIntoDB.PerformClick()
+        Assert.AreEqual("Vertrag", Text.Encoding.UTF8.GetString(CType(Query("select content from T_DOC_BIN where docid = 1").Rows(0)(0), Byte())))
+        Assert.AreEqual(1, Query("select * from T_DOC_BIN").Rows.Count)
+        StringAssert.Contains("Docid=2", Application.OpenForms.Cast(Of Form).Last.Controls("tbMeldung").Text)
+    End Sub
+
+    <Test>
+    Public Sub BackupKeepsSubfoldersAndStopsAfterTheCount()
+        Rights("Dokumentenmanagement", True, True, 10)
+        Category(10, "Verträge", "Wartung")
+        For i As Integer = 1 To 3
+            Document(i, 10, "100001", "Dokument " & i)
+        Next
+        Start("RKVView.FMSTree.LiegRootPath=" & Folder)
+        Dim target As String = Path.Combine(Folder, "backup")
+        OnDialog(Of FDocumentBackup)(
+            Sub(f)
+                f.tbPfad.Text = target
+                f.chkCopyAktiv.Checked = True
+                f.chkAnzahl.Checked = True
+                f.nupdown.Value = 2
+                f.cmdStart.PerformClick()
+            End Sub)
+        Uc.cmnuDocBackup.PerformClick()
+        CollectionAssert.AreEquivalent({"doc1.txt", "doc2.txt"}, Directory.GetFiles(Path.Combine(target, "docs")).Select(Function(f) Path.GetFileName(f)))
+        StringAssert.Contains("Anzahl Kopierte Dokumente: 2", OpenForm(Of FProgressform).AusgabeText)
+    End Sub
+
+    <Test>
+    Public Sub ExcelExportWritesTheVisibleRows()
+        Documents()
+        Dim target As String = Path.Combine(Folder, "export.xlsx")
+        OnDialog(Of Form)(Sub(d) ChooseFile(d, target))
+        Uc.tbFilter.SetFiltertext = "Prüf"
+        Uc.bExcelExport.PerformClick()
+        Using package As New OfficeOpenXml.ExcelPackage(New FileInfo(target))
+            Dim sheet = package.Workbook.Worksheets("Dokumente")
+            Dim header As Integer = Enumerable.Range(1, sheet.Dimension.End.Column).First(Function(c) sheet.Cells(1, c).Text = "bezeichnung")
+            Assert.AreEqual("Prüfbericht", sheet.Cells(2, header).Text)
+            Assert.AreEqual(2, sheet.Dimension.End.Row)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub KeywordAndTypeAreAddedOnceOrCleared()
+        Sql("insert into T_DOC_SCHLAGWORT (schlagwort, unterscheidung) values ('C', 'Schlagwort'), ('Vertrag', 'Schlagwort2')")
+        Documents()
+        Sql("update T_DOC_EXT set schlagwoerter = 'A;;B;A' where docid = 1")
+        Tick(1)
+        Uc.ToolStripCMBSchlagwort.Text = "C"
+        Uc.ZuweisenToolStripAddSchlagwort.PerformClick()
+        Uc.ToolStripCMBDokumentenart.Text = "Vertrag"
+        Uc.DokumentenartZuweisenToolStripMenuItem1.PerformClick()
+        Assert.AreEqual({"A;B;C;", "Vertrag;"}, Query("select schlagwoerter, schlagwoerter2 from T_DOC_EXT where docid = 1").Rows(0).ItemArray)
+        Assert.AreEqual("", Query("select schlagwoerter from T_DOC_EXT where docid = 2").Rows(0)(0))
+        Uc.ToolStripCMBSchlagwort.Text = "Einträge löschen"
+        Uc.ZuweisenToolStripAddSchlagwort.PerformClick()
+        Assert.AreEqual("", Query("select schlagwoerter from T_DOC_EXT where docid = 1").Rows(0)(0))
+        Assert.AreEqual("Zuweisung erfolgreich.", Messages.Last)
+    End Sub
+End Class
