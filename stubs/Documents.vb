@@ -34,7 +34,7 @@ Namespace TORTERIO.BLL.Documents
         Public Shared Property ExcludedCatIdsString As String = "-1"
 
         ''' <summary>How the host opens a file: with the program the desktop gives its type (xdg-open on Linux).</summary>
-        Public Shared Property Opener As Action(Of String) = Sub(file) Process.Start(If(Environment.OSVersion.Platform = PlatformID.Unix, "xdg-open", file), If(Environment.OSVersion.Platform = PlatformID.Unix,  & file & , ""))
+        Public Shared Property Opener As Action(Of String) = Sub(file) Process.Start(New ProcessStartInfo(If(Environment.OSVersion.Platform = PlatformID.Unix, "xdg-open", file)) With {.Arguments = If(Environment.OSVersion.Platform = PlatformID.Unix, ChrW(34) & file & ChrW(34), "")})
 
         ''' <summary>The document's file, or Nothing where neither candidate exists.</summary>
         Public Shared Function FindFile(ds As TORTERIODataSource, docID As Integer) As String
