@@ -15,7 +15,7 @@ Public Class FZuweisungKat
     Private Sub LoadcomboKategorie()
 
         Try
-            Dim tbKat As DataTable = DBlayer.GetDokumentenKategorien(m_ds, DocMain.m_ModulnamenBerechtigung, True)
+            Dim tbKat As DataTable = DBlayer.GetDokumentenKategorien(m_ds, ucDocControl.m_ModulnamenBerechtigung, True)
 
             ' DisplayMember and ValueMember must be set before DataSource, because binding fires
             ' SelectedIndexChanged, and LoadComboWord then needs SelectedValue to be the

@@ -156,7 +156,7 @@ Partial Public Class ucDocControl
             f.ZusatzFuerInsertStatements = zusatz
             f.StartPosition = FormStartPosition.CenterParent
 
-            f.ShowDialog()
+            If f.ShowDialog = Windows.Forms.DialogResult.OK Then LoadSchlagwort_Dokumentenart()
 
         Catch ex As Exception
             ShowError(GetType(DocMain), "Fehler " & ex.Message, ex)

@@ -12,6 +12,7 @@ Public MustInherit Class HostFixture
     Private ReadOnly m_Handlers As New Queue(Of KeyValuePair(Of Type, Action(Of Form)))
     Private ReadOnly m_Answers As New Queue(Of DialogResult)
     Private ReadOnly m_Seen As New HashSet(Of Form)
+    Private m_DialogError As Exception
     Private WithEvents m_Watcher As New Timer With {.Interval = 30}
 
     <SetUp>
@@ -32,6 +33,7 @@ Public MustInherit Class HostFixture
         m_Watcher.Stop()
         ' DocMain listens to the shared session event from its constructor on; a new test starts without the old listeners.
         GetType(SessionService).GetField("SessionValueChangedEvent", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, Nothing)
+        If m_DialogError IsNot Nothing Then Throw New Exception("Im Dialog: " & m_DialogError.Message, m_DialogError)
     End Sub
 
     Protected Sub CloseForms()
@@ -88,7 +90,7 @@ Public MustInherit Class HostFixture
     End Property
 
     Protected Function GridRows(grid As DataGridView, field As String) As List(Of String)
-        Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)(field).ToString).ToList
+        Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)(field).ToString).ToList
     End Function
 
     Protected Sub Pump()
@@ -136,8 +138,13 @@ Public MustInherit Class HostFixture
                 ' Run after this tick, so that the timer can answer the dialogs the action opens.
                 Dim action As Action(Of Form) = m_Handlers.Dequeue.Value
                 f.BeginInvoke(New MethodInvoker(Sub()
-                                                    action(f)
-                                                    If f.Visible Then f.Close()
+                                                    Try
+                                                        action(f)
+                                                    Catch ex As Exception
+                                                        m_DialogError = ex
+                                                    Finally
+                                                        If f.Visible Then f.Close()
+                                                    End Try
                                                 End Sub))
             Else
                 f.Close()
