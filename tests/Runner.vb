@@ -27,7 +27,7 @@ Public Module Runner
             Catch ex As TargetInvocationException
                 failed += 1
                 Console.WriteLine("FAIL " & name & ": " & ex.InnerException.Message)
-                Console.WriteLine(ex.InnerException.StackTrace)
+                Console.WriteLine(ex.InnerException.ToString)
             End Try
         Next
         Console.WriteLine(passed & " passed, " & failed & " failed")
