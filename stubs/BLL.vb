@@ -61,7 +61,11 @@ Namespace TORTERIO.BLL
         End Sub
 
         Public Shared Sub AddImageColumnToDG(grid As DataGridView, name As String, image As Image, width As Integer, header As String)
-            Setup(grid, New DataGridViewImageColumn With {.Image = image}, name, header, "", width, DataGridViewAutoSizeColumnsMode.None, True, True)
+            Dim col = Setup(grid, New DataGridViewImageColumn With {.Image = image}, name, header, "", width, DataGridViewAutoSizeColumnsMode.None, True, True)
+            ' A cell without a value shows the column's image (on .NET it does so by itself).
+            AddHandler grid.CellFormatting, Sub(sender, e)
+                                                If e.ColumnIndex = col.Index AndAlso e.Value Is Nothing Then e.Value = image
+                                            End Sub
         End Sub
 
         Public Shared Sub AddEditColumnToDG(grid As DataGridView)

@@ -324,11 +324,10 @@ Namespace TORTERIO.BLL.DRARALIO
             Controls.Add(bar)
             FMCommon.AddTextboxColumnToDG(dgDocs, "colDocID", "DokID", "docid", 0, 50, DataGridViewAutoSizeColumnsMode.None, True, True)
             FMCommon.AddTextboxColumnToDG(dgDocs, "colBezeichnung", "Bezeichnung", "bezeichnung", 500, 200, DataGridViewAutoSizeColumnsMode.Fill, Not allowWrite, True)
-            dgDocs.Columns.Add(New DataGridViewComboBoxColumn With {.Name = "colFirma", .HeaderText = "Firma", .DataPropertyName = "firmenid", .ReadOnly = Not allowWrite,
-                               .DataSource = ds.RunQuery("select autoid, firma from T_FIRMENVERWALTUNG order by firma"), .ValueMember = "autoid", .DisplayMember = "firma"})
+            FMCommon.AddTextboxColumnToDG(dgDocs, "colFirma", "Firma", "firma", 200, 120, DataGridViewAutoSizeColumnsMode.None, Not allowWrite, True)
             FMCommon.AddTextboxColumnToDG(dgDocs, "colSchlagwoerter", "Schlagwörter", "schlagwoerter", 500, 120, DataGridViewAutoSizeColumnsMode.None, Not allowWrite, True)
             FMCommon.AddTextboxColumnToDG(dgDocs, "colSchlagwoerter2", "Dokumentenart", "schlagwoerter2", 500, 120, DataGridViewAutoSizeColumnsMode.None, Not allowWrite, True)
-            dgDocs.Columns.Add(New DataGridViewButtonColumn With {.Name = "colEntfernen", .Text = "Entfernen", .UseColumnTextForButtonValue = True})
+            dgDocs.Columns.Add(New DataGridViewButtonColumn With {.Name = "colEntfernen", .HeaderText = "", .Text = "Entfernen", .UseColumnTextForButtonValue = True})
             cmdUpload.Visible = allowWrite
             LoadDocs()
         End Sub
@@ -354,7 +353,8 @@ Namespace TORTERIO.BLL.DRARALIO
         ''' <summary>Loads the documents again; texts edited so far are saved first.</summary>
         Private Sub LoadDocs()
             If m_dt IsNot Nothing Then SaveTexts()
-            m_dt = m_ds.RunQuery("select ext.docid, ext.bezeichnung, ext.firmenid, ext.schlagwoerter, ext.schlagwoerter2 from T_DOC_EXT ext inner join ixDoc ix on ix.id = ext.docid " &
+            m_dt = m_ds.RunQuery("select ext.docid, ext.bezeichnung, fir.firma, ext.schlagwoerter, ext.schlagwoerter2 from T_DOC_EXT ext inner join ixDoc ix on ix.id = ext.docid " &
+                                 "left join T_FIRMENVERWALTUNG fir on fir.autoid = ext.firmenid " &
                                  "where ext.rkv_id = @p0 and ext.categoryid = @p1 and ext.wid = @p2 order by ext.docid", m_Key, m_Category, m_Word)
             dgDocs.DataSource = m_dt
         End Sub
@@ -407,8 +407,12 @@ Namespace TORTERIO.BLL.DRARALIO
             dgDocs.BindingContext(m_dt).EndCurrentEdit()
             For Each r As DataRow In m_dt.Rows
                 If r.RowState = DataRowState.Modified Then
-                    m_ds.ExcecuteNonQuery("update T_DOC_EXT set bezeichnung = @p0, firmenid = @p1, schlagwoerter = @p2, schlagwoerter2 = @p3 where docid = @p4",
-                                          r("bezeichnung"), r("firmenid"), r("schlagwoerter"), r("schlagwoerter2"), r("docid"))
+                    ' The firm is given by its name; a name not yet known becomes a new firm.
+                    If r("firma").ToString <> "" AndAlso m_ds.RunQuery("select autoid from T_FIRMENVERWALTUNG where firma = @p0", r("firma")).Rows.Count = 0 Then
+                        m_ds.ExcecuteNonQuery("insert into T_FIRMENVERWALTUNG (firma) values (@p0)", r("firma"))
+                    End If
+                    m_ds.ExcecuteNonQuery("update T_DOC_EXT set bezeichnung = @p0, firmenid = (select autoid from T_FIRMENVERWALTUNG where firma = @p1), schlagwoerter = @p2, schlagwoerter2 = @p3 where docid = @p4",
+                                          r("bezeichnung"), r("firma"), r("schlagwoerter"), r("schlagwoerter2"), r("docid"))
                 End If
             Next
             m_dt.AcceptChanges()

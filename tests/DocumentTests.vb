@@ -38,12 +38,14 @@ Public Class DocumentTests
             Sub(f)
                 f.UploadFile(upload)
                 f.dgDocs.Rows(0).Cells("colBezeichnung").Value = "Wartungsvertrag 2027"
+                f.dgDocs.Rows(0).Cells("colFirma").Value = "Lift GmbH"
                 f.dgDocs.Rows.Cast(Of DataGridViewRow).Where(Function(r) CInt(r.Cells("colDocID").Value) = 2).ToList.ForEach(
                     Sub(r) f.dgDocs.GetType.GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.dgDocs, {New DataGridViewCellEventArgs(f.dgDocs.Columns("colEntfernen").Index, r.Index)}))
                 f.cmdOK.PerformClick()
             End Sub)
         ClickCell("colEdit", 1)
         CollectionAssert.AreEquivalent({"Wartungsvertrag 2027", "neu"}, GridRows(Uc.dgDokumente, "bezeichnung"))
+        CollectionAssert.AreEquivalent({"Lift GmbH", ""}, GridRows(Uc.dgDokumente, "firma"))
     End Sub
 
     <Test>
