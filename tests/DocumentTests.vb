@@ -143,8 +143,12 @@ Public Class DocumentTests
         Documents()
         Dim target As New Panel With {.AllowDrop = True, .Dock = DockStyle.Bottom, .Height = 100}
         Dim dropped As New Dictionary(Of String, String)
+        Dim paths As New List(Of String)
         AddHandler target.DragEnter, Sub(s, e) e.Effect = DragDropEffects.Copy
-        AddHandler target.DragDrop, Sub(s, e) dropped = CType(e.Data.GetData(DataFormats.FileDrop), Specialized.StringCollection).Cast(Of String).ToDictionary(Function(f) Path.GetFileName(f), Function(f) File.ReadAllText(f))
+        AddHandler target.DragDrop, Sub(s, e)
+                                        paths.AddRange(CType(e.Data.GetData(DataFormats.FileDrop), Specialized.StringCollection).Cast(Of String))
+                                        dropped = paths.ToDictionary(Function(f) Path.GetFileName(f), Function(f) File.ReadAllText(f))
+                                    End Sub
         HostForm.Controls.Add(target)
         Tick(2)
         Pump()
@@ -160,6 +164,6 @@ Public Class DocumentTests
         Pump()
         CollectionAssert.AreEquivalent({"Wartungsvertrag.txt", "Prüfbericht.txt"}, dropped.Keys)
         Assert.AreEqual("Bericht", dropped("Prüfbericht.txt"))
-        Assert.IsFalse(Directory.GetDirectories(Path.GetTempPath(), "dragdrop_*").Any)
+        Assert.IsFalse(paths.Any(Function(f) File.Exists(f)))
     End Sub
 End Class
