@@ -142,28 +142,34 @@ Public Class DocumentTests
     Public Sub DraggedRowsHandTheirFilesToTheDropTarget()
         Documents()
         Dim target As New Panel With {.AllowDrop = True, .Dock = DockStyle.Bottom, .Height = 100}
-        Dim dropped As New Dictionary(Of String, String)
+        Dim dragged As New Dictionary(Of String, String)
         Dim paths As New List(Of String)
-        AddHandler target.DragEnter, Sub(s, e) e.Effect = DragDropEffects.Copy
-        AddHandler target.DragDrop, Sub(s, e)
-                                        paths.AddRange(CType(e.Data.GetData(DataFormats.FileDrop), Specialized.StringCollection).Cast(Of String))
-                                        dropped = paths.ToDictionary(Function(f) Path.GetFileName(f), Function(f) File.ReadAllText(f))
-                                    End Sub
+        Dim dropped As Boolean = False
+        ' The files are read while they are dragged over the target: Mono may deliver the drop itself
+        ' only after the plug-in has already removed its temporary copies.
+        AddHandler target.DragEnter, Sub(s, e)
+                                         e.Effect = DragDropEffects.Copy
+                                         paths = CType(e.Data.GetData(DataFormats.FileDrop), Specialized.StringCollection).Cast(Of String).ToList
+                                         dragged = paths.ToDictionary(Function(f) Path.GetFileName(f), Function(f) File.ReadAllText(f))
+                                     End Sub
+        AddHandler target.DragOver, Sub(s, e) e.Effect = DragDropEffects.Copy
+        AddHandler target.DragDrop, Sub(s, e) dropped = True
         HostForm.Controls.Add(target)
         Tick(2)
         Pump()
         Dim cell As Rectangle = Uc.dgDokumente.GetCellDisplayRectangle(Uc.dgDokumente.Columns("colAZ").Index, 0, False)
         Dim from As Point = Uc.dgDokumente.PointToScreen(New Point(cell.X + 5, cell.Y + 5))
         Dim drop As Point = target.PointToScreen(New Point(50, 50))
-        Process.Start("xdotool", String.Format("mousemove {0} {1} mousedown 1 sleep 0.3 mousemove {2} {3} sleep 0.5 mousemove {4} {5} sleep 0.5 mousemove {6} {5} sleep 0.5 mouseup 1", from.X, from.Y, from.X + 20, from.Y + 20, drop.X, drop.Y, drop.X + 5))
+        Process.Start("xdotool", String.Format("mousemove {0} {1} sleep 0.3 mousedown 1 sleep 0.3 mousemove {2} {3} sleep 0.5 mousemove {4} {5} sleep 0.5 mousemove {6} {5} sleep 0.5 mouseup 1", from.X, from.Y, from.X + 20, from.Y + 20, drop.X, drop.Y, drop.X + 5))
         Dim until As Date = Now.AddSeconds(10)
-        While dropped.Count = 0 AndAlso Now < until
+        While Not dropped AndAlso Now < until
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         End While
         Pump()
-        CollectionAssert.AreEquivalent({"Wartungsvertrag.txt", "Prüfbericht.txt"}, dropped.Keys)
-        Assert.AreEqual("Bericht", dropped("Prüfbericht.txt"))
+        Assert.IsTrue(dropped)
+        CollectionAssert.AreEquivalent({"Wartungsvertrag.txt", "Prüfbericht.txt"}, dragged.Keys)
+        Assert.AreEqual("Bericht", dragged("Prüfbericht.txt"))
         Assert.IsFalse(paths.Any(Function(f) File.Exists(f)))
     End Sub
 End Class
