@@ -85,9 +85,9 @@ Namespace DOX.Framework.Core
     Public Class HidSecurityProvider
         Private ReadOnly m_Assigned As List(Of String)
         Private ReadOnly m_All As Boolean
-        Public Sub New(ds As TORTERIODataSource, user As Secure.Interface.User)
-            m_All = CInt(ds.RunQuery("select count(*) from T_HOST_RECHTE where userid = @p0 and sgadmin = 1", user.ID).Rows(0)(0)) > 0
-            m_Assigned = (From r As DataRow In ds.RunQuery("select distinct hid from T_HOST_RECHTE where userid = @p0 and hid is not null", user.ID).Rows Select CStr(r(0))).ToList
+        Public Sub New(ds As TORTERIODataSource, provider As Secure.Interface.ISecurityProvider)
+            m_All = provider.IsUserSGAdmin()
+            m_Assigned = (From r As DataRow In ds.RunQuery("select distinct hid from T_HOST_RECHTE where userid = @p0 and hid is not null", provider.CurrentUser.ID).Rows Select CStr(r(0))).ToList
         End Sub
         Public Function IsHidAssigned(hid As HID) As Boolean
             Return m_All OrElse m_Assigned.Any(Function(a) hid.Value.StartsWith(a))
@@ -106,8 +106,7 @@ Namespace DOX.Framework.Core
     Public Class Infrastructure
         Public Shared Property AppSpaces As Dictionary(Of String, ApplicationSpace)
         Public Shared Sub Initialize(ds As TORTERIODataSource, manager As TORTERIO.PlugInLib.PlugInManager)
-            Dim user As Secure.Interface.User = manager.SecurityProvider.CurrentUser
-            AppSpaces = New Dictionary(Of String, ApplicationSpace) From {{"Standard", New ApplicationSpace With {.SecurityProvider = New HidSecurityProvider(ds, user)}}}
+            AppSpaces = New Dictionary(Of String, ApplicationSpace) From {{"Standard", New ApplicationSpace With {.SecurityProvider = New HidSecurityProvider(ds, manager.SecurityProvider)}}}
         End Sub
     End Class
 End Namespace
