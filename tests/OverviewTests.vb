@@ -128,6 +128,7 @@ Public Class OverviewTests
         Uc.tbFilter.SetFiltertext = "Grundriss"
         CollectionAssert.AreEqual({"2"}, GridRows(Uc.dgDokumente, "docid"))
         Uc.tbFilter.SetFiltertext = ""
+        Assert.IsTrue({Uc.D1, Uc.D2}.All(Function(d) Uc.FlowLayoutPanel2.ClientRectangle.Contains(d.Bounds)), "Datumsauswahl sichtbar")
         Uc.D1.Value = New Date(2026, 1, 1)
         Uc.D2.Value = New Date(2026, 3, 1)
         Uc.fDate.PerformClick()

@@ -57,6 +57,7 @@ Public Class ReportTests
         Dim report As TORTERIO.BLL.DRARALIO.FReports = Nothing
         OnDialog(Of FReportZeitraum)(
             Sub(f)
+                Assert.IsTrue(f.FlowLayoutPanel1.ClientRectangle.Contains(f.dtpBis.Bounds), "Datumsauswahl sichtbar")
                 f.dtpVon.Value = New Date(2026, 11, 1)
                 f.dtpBis.Value = New Date(2026, 12, 31)
                 listed.AddRange(f.dgStammdaten.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colDokument").Value & "|" & r.Cells("colUploadUser").Value)))
