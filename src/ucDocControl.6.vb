@@ -422,7 +422,7 @@ Partial Public Class ucDocControl
             Next
 
             ' Sort the DataTable by Datum_Beginn in ascending order
-            search.DefaultView.Sort = "Datum_Beginn ASC"
+            search.DefaultView.Sort = "datum_BeginnSort ASC"
 
             ' Set the filtered and sorted data back to the DataGridView
             dgDokumente.DataSource = search

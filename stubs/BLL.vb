@@ -247,12 +247,18 @@ Namespace TORTERIO.BLL
         End Sub
 
         Public Shared Sub ApplyListenansicht(ds As TORTERIODataSource, modul As String, ansicht As String, userID As Integer, grid As DataGridView)
-            Dim dt As DataTable = ds.RunQuery("select spalte, eigenschaft, wert from T_HOST_LISTENANSICHT where modul = @p0 and ansicht = @p1 and userid = @p2 order by eigenschaft desc, cast(wert as integer)", modul, ansicht, userID)
+            Dim dt As DataTable = ds.RunQuery("select spalte, eigenschaft, wert from T_HOST_LISTENANSICHT where modul = @p0 and ansicht = @p1 and userid = @p2", modul, ansicht, userID)
+            Dim saved As New Dictionary(Of DataGridViewColumn, Integer)
             For Each r As DataRow In dt.Rows
                 If Not grid.Columns.Contains(CStr(r("spalte"))) Then Continue For
                 Dim col As DataGridViewColumn = grid.Columns(CStr(r("spalte")))
                 If CStr(r("eigenschaft")) = "Width" Then col.Width = CInt(r("wert"))
-                If CStr(r("eigenschaft")) = "Index" Then col.DisplayIndex = Math.Min(CInt(r("wert")), grid.Columns.Count - 1)
+                If CStr(r("eigenschaft")) = "Index" Then saved(col) = CInt(r("wert"))
+            Next
+            ' Every column goes to the end in the saved order. Mono renumbers the columns after each
+            ' change instead of shifting them as .NET does; an index past the last column is never a tie.
+            For Each col As DataGridViewColumn In grid.Columns.Cast(Of DataGridViewColumn).OrderBy(Function(c) If(saved.ContainsKey(c), saved(c), c.DisplayIndex)).ToList
+                col.DisplayIndex = grid.Columns.Count
             Next
         End Sub
 

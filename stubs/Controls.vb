@@ -43,6 +43,22 @@ Namespace TORTERIO
         Protected Overrides Function CreateColumnsInstance() As DataGridViewColumnCollection
             Return New TORTERIO_ColumnCollection(Me)
         End Function
+
+        Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
+            Return New TORTERIO_RowCollection(Me)
+        End Function
+    End Class
+
+    ''' <summary>Removing a bound row deletes its row of the data source, as on .NET (Mono removes only the grid's row).</summary>
+    Public Class TORTERIO_RowCollection
+        Inherits DataGridViewRowCollection
+        Public Sub New(grid As DataGridView)
+            MyBase.New(grid)
+        End Sub
+        Public Overrides Sub Remove(dataGridViewRow As DataGridViewRow)
+            Dim bound As DataRowView = TryCast(dataGridViewRow.DataBoundItem, DataRowView)
+            If bound Is Nothing Then MyBase.Remove(dataGridViewRow) Else bound.Delete()
+        End Sub
     End Class
 
     Public Class TORTERIO_ColumnCollection
@@ -77,12 +93,12 @@ Namespace TORTERIO
     End Class
 
     ''' <summary>Typing filters the grid's bound table by the text over the grid's columns, together
-    ''' with ManualFilter; FilterLabel shows the count.</summary>
+    ''' with ManualFilter; FilterLabel shows the count. New data in the grid is filtered and counted too.</summary>
     Public Class DataGridFilterBox
         Inherits TextBox
         Private WithEvents m_Timer As New Timer With {.Interval = 250}
         Private m_ManualFilter As String
-        Public Property Datagrid As DataGridView
+        Public WithEvents Datagrid As DataGridView
         Public Property ExcludeColumns As String()
         Public Property FilterLabel As Label
         Public Property FilterPrefix As String
@@ -123,6 +139,10 @@ Namespace TORTERIO
 
         Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
             m_Timer.Stop()
+            ApplyFilter()
+        End Sub
+
+        Private Sub Datagrid_DataSourceChanged(sender As Object, e As EventArgs) Handles Datagrid.DataSourceChanged
             ApplyFilter()
         End Sub
 

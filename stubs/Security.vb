@@ -58,9 +58,9 @@ Namespace TORTERIO.BLL.DRARALIO
             Return If(ReadPolicy("liegid is null", modul, Nothing), New DRARALIOSecurityPolicy)
         End Function
 
-        ''' <summary>The right for one property; Nothing where the user has none for it.</summary>
+        ''' <summary>The right for one property; without rights where the user has none for it.</summary>
         Public Shared Function GetInheritedSecPolicyProjectDependend(modul As String, liegid As String) As DRARALIOSecurityPolicy
-            Return ReadPolicy("liegid = @p2", modul, liegid)
+            Return If(ReadPolicy("liegid = @p2", modul, liegid), New DRARALIOSecurityPolicy)
         End Function
 
         Private Shared Function ReadPolicy(condition As String, modul As String, liegid As String) As DRARALIOSecurityPolicy

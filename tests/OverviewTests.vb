@@ -45,9 +45,11 @@ Public Class OverviewTests
         Sql("update T_DOC_EXT set laufzeitbis = @p0 where docid = 2", New Date(2020, 1, 1))
         Start()
         CollectionAssert.AreEqual({"1"}, GridRows(Uc.dgDokumente, "docid"))
+        Assert.AreEqual("Anzahl: 1", Uc.lbAnzahl.Text)
         Uc.chkShowAuchInaktive.Checked = True
         Uc.cmdReload.PerformClick()
         CollectionAssert.AreEquivalent({"1", "2"}, GridRows(Uc.dgDokumente, "docid"))
+        Assert.AreEqual("Anzahl: 2", Uc.lbAnzahl.Text)
     End Sub
 
     <Test>
@@ -56,6 +58,7 @@ Public Class OverviewTests
         Sql("update T_HOST_RECHTE set grouplevel = 200")
         Rights("Dokumentenmanagement", True, False, 200, liegid:="100001")
         Rights("Dokumentenmanagement", False, False, 200, liegid:="100002")
+        Sql("insert into T_LIEGENSCHAFT values ('100003', 'Werkstatt', 'Büro', 'WS', 'Gasse 3')")
         Start()
         CollectionAssert.AreEqual({"1"}, GridRows(Uc.dgDokumente, "docid"))
         CollectionAssert.AreEqual({"Hauptgebäude - Ring 1"}, Uc.trvLieg.Nodes(0).Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).Select(Function(n) n.Text))
@@ -122,19 +125,21 @@ Public Class OverviewTests
     <Test>
     Public Sub TextAndDateFilters()
         TwoDocuments()
-        Sql("update T_DOC_EXT set datum_beginn = '01.02.2026' where docid = 1")
+        Document(3, 10, "100001", "Nachtrag")
+        Sql("update T_DOC_EXT set datum_beginn = '20.02.2026' where docid = 1")
         Sql("update T_DOC_EXT set datum_beginn = '01.06.2026' where docid = 2")
+        Sql("update T_DOC_EXT set datum_beginn = '10.03.2026' where docid = 3")
         Start()
         Uc.tbFilter.SetFiltertext = "Grundriss"
         CollectionAssert.AreEqual({"2"}, GridRows(Uc.dgDokumente, "docid"))
         Uc.tbFilter.SetFiltertext = ""
         Assert.IsTrue({Uc.D1, Uc.D2}.All(Function(d) Uc.FlowLayoutPanel2.ClientRectangle.Contains(d.Bounds)), "Datumsauswahl sichtbar")
         Uc.D1.Value = New Date(2026, 1, 1)
-        Uc.D2.Value = New Date(2026, 3, 1)
+        Uc.D2.Value = New Date(2026, 3, 31)
         Uc.fDate.PerformClick()
-        CollectionAssert.AreEqual({"1"}, GridRows(Uc.dgDokumente, "docid"))
+        CollectionAssert.AreEqual({"1", "3"}, GridRows(Uc.dgDokumente, "docid"))
         Uc.fDate.PerformClick()
-        Assert.AreEqual(2, Uc.dgDokumente.Rows.Count)
+        Assert.AreEqual(3, Uc.dgDokumente.Rows.Count)
     End Sub
 
     <Test>
@@ -142,15 +147,22 @@ Public Class OverviewTests
         TwoDocuments()
         Start()
         Uc.dgDokumente.Columns("colAZ").Width = 222
+        Uc.dgDokumente.Columns("colDocName").DisplayIndex = 2
+        Dim order As List(Of String) = ColumnOrder()
         Plugin.btnDocSaveAnsicht.PerformClick()
         Assert.AreEqual("Speichern der Ansichtseinstellungen erfolgreich", Messages.Last)
         CloseForms()
         Start()
         Assert.AreEqual(222, Uc.dgDokumente.Columns("colAZ").Width)
+        CollectionAssert.AreEqual(order, ColumnOrder())
         Plugin.btnDocAnsichtZurücksetzen.PerformClick()
         Assert.AreEqual(0, Query("select * from T_HOST_LISTENANSICHT").Rows.Count)
         Assert.AreEqual(100, Uc.dgDokumente.Columns("colAZ").Width)
     End Sub
+
+    Private Function ColumnOrder() As List(Of String)
+        Return Uc.dgDokumente.Columns.Cast(Of DataGridViewColumn).OrderBy(Function(c) c.DisplayIndex).Select(Function(c) c.Name).ToList
+    End Function
 
     <Test>
     Public Sub SessionValueOpensTheDocumentOrSaysNotFound()

@@ -22,15 +22,17 @@ Public Class ProcessTests
         f.Show()
         Pump()
         Assert.AreEqual("colZuweisung", docs.dgDokumente.Columns.Cast(Of DataGridViewColumn).OrderBy(Function(c) c.DisplayIndex).First.Name)
-        Dim row As Integer = docs.dgDokumente.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, DataRowView)("docid").ToString = "2").Index
-        docs.dgDokumenteClickCell(docs.dgDokumente, New DataGridViewCellEventArgs(docs.dgDokumente.Columns("colZuweisung").Index, row))
-        Assert.AreEqual("Dokument erfolgreich zugewiesen", Messages.Last)
-        CollectionAssert.AreEqual({"Prüfbericht"}, GridRows(docs.dgZugewiesene, "bezeichnung"))
+        For Each docid As String In {"2", "1"}
+            Dim row As Integer = docs.dgDokumente.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, DataRowView)("docid").ToString = docid).Index
+            docs.dgDokumenteClickCell(docs.dgDokumente, New DataGridViewCellEventArgs(docs.dgDokumente.Columns("colZuweisung").Index, row))
+            Assert.AreEqual("Dokument erfolgreich zugewiesen", Messages.Last)
+        Next
+        CollectionAssert.AreEqual({"Prüfbericht", "Wartungsvertrag"}, GridRows(docs.dgZugewiesene, "bezeichnung"))
         Assert.AreEqual("Zugewiesene Dokumente (Karteireiter Dokumente)", docs.lbTextZugew.Text)
         docs.dgZugewiesene.GetType.GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(docs.dgZugewiesene, {New DataGridViewCellEventArgs(docs.dgZugewiesene.Columns("colDelete").Index, 0)})
         Assert.AreEqual("Wollen Sie die Zuweisung wirklich entfernen?", Messages.Last)
-        Assert.AreEqual(0, docs.dgZugewiesene.Rows.Count)
-        Assert.AreEqual(0, Query("select * from T_HOST_DOKZUWEISUNG").Rows.Count)
+        CollectionAssert.AreEqual({"Wartungsvertrag"}, GridRows(docs.dgZugewiesene, "bezeichnung"))
+        CollectionAssert.AreEqual({1L}, Query("select docid from T_HOST_DOKZUWEISUNG").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
     End Sub
 
     Private Function Photo(id As Integer) As String
