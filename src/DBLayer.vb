@@ -509,6 +509,7 @@ Public Class DBlayer
                     dr("sortDatum") = dr("ausgabedatum")
                 End If
             Next
+            dt.AcceptChanges()
 
             Return dt
         Catch ex As Exception

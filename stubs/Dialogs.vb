@@ -32,7 +32,7 @@ Namespace TORTERIO.BLL
     Public Class FEintragAdd
         Inherits Form
         Public ReadOnly dgEintraege As New DataGridView With {.Dock = DockStyle.Fill, .Name = "dgEintraege", .ReadOnly = True, .AllowUserToAddRows = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect}
-        Public ReadOnly tbEintrag As New TextBox With {.Width = 200, .Name = "tbEintrag"}
+        Public ReadOnly tbEintrag As New TextBox With {.Width = 150, .Name = "tbEintrag"}
         Public WithEvents cmdAdd As New Button With {.Text = "Hinzufügen", .Name = "cmdAdd"}
         Public WithEvents cmdDelete As New Button With {.Text = "Löschen", .Name = "cmdDelete"}
         Public WithEvents cmdOK As New Button With {.Text = "OK", .Name = "cmdOK"}

@@ -11,7 +11,7 @@ create table T_DOC_WORDTOCAT (CategoryID integer, WID integer, Word text, primar
 create table T_DOC_NORM (AutoID integer primary key autoincrement, Norm text, Code text, Nr text, Teil text, HauptabschnittNr text,
   Zusaetze text, Haupttext text, Textteil text, TextHauptabschnitt text, Ausgabedatum datetime, Form text, Sprache text, Archiv text,
   Zusatz text, Datei text, DocID integer, CRUID integer, CRDAT datetime, CHUID integer, CHDAT datetime);
-create table T_DOC_SCHLAGWORT (AutoID integer primary key autoincrement, Schlagwort text, Unterscheidung text, Systemschlagwort integer,
+create table T_DOC_SCHLAGWORT (AutoID integer primary key autoincrement, Schlagwort text, Unterscheidung text default 'Schlagwort', Systemschlagwort integer,
   CRUID integer, CRDAT datetime);
 create table T_DOC_BIN (DocID integer primary key, Content blob);
 create table T_LIEGENSCHAFT (LIEGID text primary key, Wirtschaftskoerper text, Objekttyp text, KBEZ text, Strasse text);

@@ -35,6 +35,7 @@ Public Class AdminTests
         Dim listed As List(Of String) = Nothing
         OnDialog(Of FEintragAdd)(
             Sub(f)
+                Assert.IsTrue({f.tbEintrag, f.cmdAdd, f.cmdDelete, f.cmdOK}.All(Function(c) c.Parent.ClientRectangle.Contains(c.Bounds)), "Knöpfe sichtbar")
                 listed = GridRows(f.dgEintraege, "schlagwort")
                 f.tbEintrag.Text = "Brandschutz"
                 f.cmdAdd.PerformClick()
@@ -63,7 +64,7 @@ Public Class AdminTests
         Sql("update T_DOC_EXT set schlagwoerter = 'Lift;Dach;' where docid = 1")
         Sql("update T_DOC_EXT set schlagwoerter = 'Dach;Keller;' where docid = 2")
         Uc.cmnUebernahme.PerformClick()
-        CollectionAssert.AreEquivalent({"Lift", "Dach", "Keller"}, Query("select schlagwort from T_DOC_SCHLAGWORT").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+        CollectionAssert.AreEquivalent({"Lift", "Dach", "Keller"}, Query("select schlagwort from T_DOC_SCHLAGWORT where unterscheidung = 'Schlagwort'").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
         Assert.AreEqual("Abgleich erfolgreich", Messages.Last)
     End Sub
 

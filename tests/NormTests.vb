@@ -54,6 +54,7 @@ Public Class NormTests
         f.cmdSave.PerformClick()
         Dim saved As DataRow = Query("select code, ausgabedatum, chuid from T_DOC_NORM where norm = 'A 2050'").Rows(0)
         Assert.AreEqual(New Object() {"Z", New Date(2021, 5, 4), 1L}, saved.ItemArray)
+        Assert.AreEqual(1, Query("select * from T_DOC_NORM where chuid is not null").Rows.Count)
         Assert.AreEqual("Speichern erfolgreich", Messages.Last)
     End Sub
 
