@@ -93,14 +93,15 @@ Public Class DBlayer
 
             For Each dr As DataRow In dt.Rows
                 For Each appSpace As DOX.Framework.Core.ApplicationSpace In DOX.Framework.Core.Infrastructure.AppSpaces.Values
-                    ' A row is dropped when any app space does not assign its hid. Rows with a
-                    ' null or empty hid are always kept.
+                    ' A row is dropped when any app space does not assign its hid; it is listed
+                    ' once. Rows with a null or empty hid are always kept.
                     If Not IsDBNull(dr("hid")) Then 'wenn hid vergeben ist
                         If dr("hid").ToString <> String.Empty Then 'wenn HID gefüllt ist
                             'wenn Benutzer keine Reichweite hat
                             If Not appSpace.SecurityProvider.IsHidAssigned(New DOX.Framework.Core.HID(CType(dr("hid"), String))) Then
                                 'Ordner hinzufügen
                                 alReich.Add(dr)
+                                Exit For
                             End If
                         End If
                     End If
@@ -220,7 +221,7 @@ Public Class DBlayer
 
             Dim dtObjHids As DataTable = ds.RunQuery(strQueryObjId)
             For Each drObjKey As DataRow In dtObjHids.Rows
-                If Not alObjHids.ContainsKey(drObjKey("hid")) Then
+                If Not alObjHids.ContainsKey(drObjKey("rkv_id")) Then
                     alObjHids.Add(drObjKey("rkv_id"), drObjKey)
                 End If
             Next

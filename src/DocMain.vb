@@ -117,6 +117,7 @@ Public Class DocMain
             Else
                 MsgBox("Keine Person ausgewählt", MsgBoxStyle.Information)
             End If
+            auswahlbox.Dispose()
         Catch ex As Exception
             LogHandler.ShowError(GetType(DocMain), "Fehler beim Bericht " & ex.Message, ex)
         End Try
@@ -218,6 +219,8 @@ Public Class DocMain
                 panMain.Controls.Remove(m_UcDocControl)
                 m_UcDocControl.Dispose()
             End If
+            ' FLMain_Load adds the header again.
+            panTop.Controls.Clear()
             FLMain_Load(Me, e)
             MsgBox("Ansicht zurücksetzen wurde erfolgreich durchgesetzt", MsgBoxStyle.Information)
         Catch ex As Exception

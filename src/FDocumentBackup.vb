@@ -103,9 +103,12 @@ Public Class FDocumentBackup
 
 
                         ' Swapping the root keeps the subfolder structure: root "C:\temp", path
-                        ' "C:\temp\A\B", target "E:\Bak" gives "E:\Bak\A\B\label.ext". A path
-                        ' without the root stays unchanged.
-                        zieldatei = System.IO.Path.Combine(dr.Item("path").ToString.Replace(rootpathOrg, zielpfad), dr.Item("label") & "." & dr.Item("ext").ToString)
+                        ' "C:\temp\A\B", target "E:\Bak" gives "E:\Bak\A\B\label.ext". The root
+                        ' matches in any letter case; a path outside it goes whole below the target,
+                        ' "D:\A" as "E:\Bak\D\A".
+                        Dim unterordner As String = dr.Item("path").ToString
+                        unterordner = If(unterordner.StartsWith(rootpathOrg, StringComparison.OrdinalIgnoreCase), unterordner.Substring(rootpathOrg.Length), unterordner.Replace(":", ""))
+                        zieldatei = System.IO.Path.Combine(System.IO.Path.Combine(zielpfad, unterordner.TrimStart("\"c, "/"c)), dr.Item("label") & "." & dr.Item("ext").ToString)
 
 
                         log &= "rootpath: " & rootpathOrg & vbNewLine

@@ -278,6 +278,7 @@ Partial Class FNormen
         Me.dgStammdaten.AllowUserToDeleteRows = False
         Me.dgStammdaten.AllowUserToResizeRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgStammdaten.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgStammdaten.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -290,6 +291,7 @@ Partial Class FNormen
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgStammdaten.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgStammdaten.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgStammdaten.DefaultCellBehavior = CType(((TORTERIO.ADGV.ADGVColumnHeaderCellBehavior.Filter Or TORTERIO.ADGV.ADGVColumnHeaderCellBehavior.Sort) _
             Or TORTERIO.ADGV.ADGVColumnHeaderCellBehavior.GroupBy), TORTERIO.ADGV.ADGVColumnHeaderCellBehavior)
@@ -300,6 +302,7 @@ Partial Class FNormen
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgStammdaten.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgStammdaten.DefaultDateTimeGrouping = CType(((TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping.Year Or TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping.Month) _
             Or TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping.Day), TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping)
         Me.dgStammdaten.EnableHeadersVisualStyles = False

@@ -384,7 +384,10 @@ Public Class FNormen
         Try
 
             ' Inserts and deletes already go to the database directly, so only Modified rows are
-            ' sent here. The message is shown even when no row was Modified.
+            ' sent here. The message is shown even when no row was Modified. The grid's pending
+            ' edit is committed first, so a row edited without leaving it counts as Modified.
+            dgStammdaten.EndEdit()
+            BindingContext(m_dt).EndCurrentEdit()
             For Each r As DataRow In m_dt.Rows
                 If r.RowState = DataRowState.Modified Then
                     DBlayer.UpdateNormen(m_ds, r)

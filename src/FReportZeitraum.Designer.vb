@@ -172,6 +172,7 @@ Partial Class FReportZeitraum
         Me.dgStammdaten.AllowUserToDeleteRows = False
         Me.dgStammdaten.AllowUserToResizeRows = False
         DataGridViewCellStyle7.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgStammdaten.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle7
         Me.dgStammdaten.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -184,6 +185,7 @@ Partial Class FReportZeitraum
         DataGridViewCellStyle8.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle8.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle8.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgStammdaten.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle8
         Me.dgStammdaten.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgStammdaten, 2)
         DataGridViewCellStyle9.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -193,6 +195,7 @@ Partial Class FReportZeitraum
         DataGridViewCellStyle9.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle9.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle9.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgStammdaten.DefaultCellStyle = DataGridViewCellStyle9
         Me.dgStammdaten.EnableHeadersVisualStyles = False
         Me.dgStammdaten.Location = New System.Drawing.Point(6, 45)
         Me.dgStammdaten.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)

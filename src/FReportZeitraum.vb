@@ -52,8 +52,10 @@ Public Class FReportZeitraum
             strSQL &= " left join T_DOC_WORDTOCAT wcat on wcat.CategoryID = ext.CategoryID and wcat.WID = ext.WID" & vbCrLf
             ' Documents without a creating user are left out of the list.
             strSQL &= "  where cruid is not null" & vbCrLf
-            strSQL &= " and convert(datetime,crdat,103) >= convert(datetime,'" & dtpVon.Value.ToString & "',103)" & vbCrLf
-            strSQL &= " and convert(datetime,crdat,103) <= convert(datetime,'" & dtpBis.Value.ToString & "',103)" & vbCrLf
+            ' Whole days: from the start of the first day to before the day after the last, each
+            ' written dd/mm/yyyy as style 103 reads it.
+            strSQL &= " and convert(datetime,crdat,103) >= convert(datetime,'" & dtpVon.Value.Date.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & "',103)" & vbCrLf
+            strSQL &= " and convert(datetime,crdat,103) < convert(datetime,'" & dtpBis.Value.Date.AddDays(1).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & "',103)" & vbCrLf
 
             ' The result is kept in m_dt and replaced on every reload.
             m_dt = m_ds.RunQuery(strSQL)
@@ -101,8 +103,7 @@ Public Class FReportZeitraum
 
             Dim Fr As New BLL.DRARALIO.FReports(PlugInLib.PlugInManager.ReportsPath, "DokManagementDirekt", pGuid, m_ds.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.ModalDialog, BLL.DRARALIO.EnumReportAusgabe.Screen)
             Fr.Filter = BLL.DRARALIO.FReports.FilterScope.Sonderfall
-            ' The report gets the same date range, as the same text, that LoadDaten puts into its
-            ' query.
+            ' The report gets the pickers' values as text; its own query reads them.
             Fr.SQLParameters.Add("@vonDate", dtpVon.Value.ToString)
             Fr.SQLParameters.Add("@bisDate", dtpBis.Value.ToString)
             Fr.SelectedReport = "Zeitraum des Dokumentenuploads"

@@ -50,6 +50,7 @@ Partial Class FVerwDokAuswahl
         Me.dgDokumente.AllowUserToDeleteRows = False
         Me.dgDokumente.AllowUserToResizeRows = False
         DataGridViewCellStyle3.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgDokumente.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle3
         Me.dgDokumente.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -62,6 +63,7 @@ Partial Class FVerwDokAuswahl
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgDokumente.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgDokumente.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgDokumente.ContextMenuStrip = Me.cms
         DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -71,6 +73,7 @@ Partial Class FVerwDokAuswahl
         DataGridViewCellStyle5.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle5.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle5.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgDokumente.DefaultCellStyle = DataGridViewCellStyle5
         Me.dgDokumente.EnableHeadersVisualStyles = False
         Me.dgDokumente.Location = New System.Drawing.Point(5, 44)
         Me.dgDokumente.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)

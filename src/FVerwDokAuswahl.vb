@@ -157,9 +157,10 @@ Public Class FVerwDokAuswahl
                                 IO.File.Move(oldFileName, newFileName)
                             End If
                         Catch ex As Exception
-                            ' A failed move is only logged. The database update below still runs,
-                            ' and the next line logs success either way.
+                            ' A failed move is logged and rethrown, so this row keeps its record
+                            ' and the outer Catch shows the error, as for the lookups above.
                             LogHandler.LogDebug(GetType(DocMain), "Fehler beim Verschieben der Dokumente", ex)
+                            Throw
                         End Try
 
                         LogHandler.LogDebug(GetType(DocMain), "Verschieben erfolgreich")
@@ -190,7 +191,7 @@ Public Class FVerwDokAuswahl
                         LogHandler.LogDebug(GetType(DocMain), "Ende Update Datenbank")
                     End If
                 Next
-                ' Shown even when individual moves failed, because those failures are only logged.
+                ' Shown only when every ticked row was moved and updated.
                 MsgBox("Import erfolgreich", vbInformation)
             End If
         Catch ex As Exception

@@ -30,7 +30,7 @@ Partial Public Class ucDocControl
                 ElseIf myDirRow("unterscheidung") = "Word" Then
                     Me.dgDokumente.Columns("colCategory").Visible = False
                     Me.dgDokumente.Columns("colWord").Visible = False
-                    myView.RowFilter = "word='" & myDirRow("word") & "'"
+                    myView.RowFilter = "category='" & myDirRow("category") & "' and word='" & myDirRow("word") & "'"
                     lbAnzahl.Text = "Anzahl: " & myView.Count
                     tbFilter.ManualFilter = "category='" & myDirRow("category") & "' and word='" & myDirRow("word") & "' and categoryid='" & myDirRow("categoryID") & "'"
                     Application.DoEvents()

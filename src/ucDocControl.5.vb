@@ -483,7 +483,7 @@ Partial Public Class ucDocControl
             End If
 
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(ucDocControl), "Fehler beim Bericht " & ex.Message, ex)
         End Try
 
     End Sub

@@ -34,7 +34,7 @@ Partial Public Class ucDocControl
             ' Each window is set to Normal before its bounds change, because a minimized or
             ' maximized window would not show the new location and size.
             f.WindowState = FormWindowState.Normal
-            f.Location = New Point(itemWidth * i, 0)
+            f.Location = New Point(scr.WorkingArea.Left + itemWidth * i, scr.WorkingArea.Top)
             f.Size = New Size(itemWidth, scr.WorkingArea.Height)
             i += 1
         Next
@@ -87,6 +87,7 @@ Partial Public Class ucDocControl
             Else
                 MsgBox("Keine Person ausgewählt", MsgBoxStyle.Information)
             End If
+            fA2.Dispose()
 
         Catch ex As Exception
             LogHandler.ShowError(GetType(DocMain), "Fehler beim Bericht " & ex.Message, ex)
@@ -148,7 +149,7 @@ Partial Public Class ucDocControl
                         If dokumentSchlagwoerter.Schlagwoerter IsNot Nothing Then
                             ' The list is ';'-separated with a trailing ';'. Empty parts and
                             ' repeats are dropped, so "A;;B;A" becomes "A;B;". The chosen entry is
-                            ' then appended unchecked, so choosing "C" gives "A;B;C;".
+                            ' then appended unless present, so choosing "C" gives "A;B;C;".
                             Dim schlagwoerterArray() = dokumentSchlagwoerter.Schlagwoerter.ToString.Split(";")
                             For Each schlagw As String In schlagwoerterArray
                                 If Not newSchlagwoerter.Contains(schlagw) AndAlso schlagw <> String.Empty Then
@@ -157,7 +158,7 @@ Partial Public Class ucDocControl
                                 End If
                             Next
                         End If
-                        sqlNewSchlagwoerter += ToolStripCMBSchlagwort.Text & ";"
+                        If Not newSchlagwoerter.Contains(ToolStripCMBSchlagwort.Text) Then sqlNewSchlagwoerter += ToolStripCMBSchlagwort.Text & ";"
                     End If
 
                     ' In the non-delete case the append has already made the string non-empty, so
@@ -209,7 +210,7 @@ Partial Public Class ucDocControl
                                 End If
                             Next
                         End If
-                        sqlNewSchlagwoerter2 += ToolStripCMBDokumentenart.Text & ";"
+                        If Not newSchlagwoerter2.Contains(ToolStripCMBDokumentenart.Text) Then sqlNewSchlagwoerter2 += ToolStripCMBDokumentenart.Text & ";"
                     End If
 
                     If sqlNewSchlagwoerter2 <> String.Empty OrElse ToolStripCMBDokumentenart.Text.ToString.ToLower = "einträge löschen" Then
@@ -416,7 +417,7 @@ Partial Public Class ucDocControl
 
             For Each dataTableRow As DataRow In dgDokumente.DataSource.Rows
                 ' Filter rows based on the date
-                If ConvertStringToDate(dataTableRow("Datum_Beginn").ToString()) >= startDate AndAlso ConvertStringToDate(dataTableRow("Datum_Beginn").ToString()) <= endDate Then
+                If ConvertStringToDate(dataTableRow("Datum_Beginn").ToString()).Date >= startDate AndAlso ConvertStringToDate(dataTableRow("Datum_Beginn").ToString()).Date <= endDate Then
                     search.ImportRow(dataTableRow)
                 End If
             Next

@@ -111,6 +111,18 @@ Public Class AdminTests
         Dim auswahl As New FVerwDokAuswahl(Db)
         auswahl.Show()
         CollectionAssert.AreEqual({"3"}, GridRows(auswahl.dgDokumente, "docid"))
+        ' a failed move keeps the record; once the target folder exists, the document moves
+        Category(1350, "Prozesse", "Dokument")
+        Sql("insert into T_DOC_WORDTOCAT values (1350, 10, 'Prozess')")
+        Sql("update ixDoc set path = @p0 where id = 3", Folder & "\docs")
+        auswahl.dgDokumente.Rows(0).Cells("colCHK").Value = True
+        auswahl.cmdZuweisen.PerformClick()
+        StringAssert.StartsWith("Fehler", Messages.Last)
+        Assert.AreEqual(15L, Query("select categoryid from T_DOC_EXT where docid = 3").Rows(0)(0))
+        Directory.CreateDirectory(Path.Combine(Folder, "PROZESSE"))
+        auswahl.cmdZuweisen.PerformClick()
+        Assert.AreEqual("Import erfolgreich", Messages.Last)
+        Assert.IsTrue(IO.File.Exists(Path.Combine(Folder, "PROZESSE", "doc3.txt")))
         Dim file As String = Path.Combine(Folder, "neu.pdf")
         IO.File.WriteAllText(file, "pdf")
         Dim add As New FDocAdd(Db, TORTERIO.BLL.DRARALIO.DRARALIOSecurityProvider.CurrentUser, "1755", "10", "1")

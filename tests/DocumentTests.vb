@@ -100,9 +100,15 @@ Public Class DocumentTests
                 f.chkAnzahl.Checked = True
                 f.nupdown.Value = 2
                 f.cmdStart.PerformClick()
+                ' the root configured in other letter case
+                File.WriteAllText(PropertiesFile, "RKVView.FMSTree.LiegRootPath=" & Folder.ToUpper)
+                PropertyService.Load(PropertiesFile)
+                f.tbPfad.Text = target & "2"
+                f.cmdStart.PerformClick()
             End Sub)
         Uc.cmnuDocBackup.PerformClick()
         CollectionAssert.AreEquivalent({"doc1.txt", "doc2.txt"}, Directory.GetFiles(Path.Combine(target, "docs")).Select(Function(f) Path.GetFileName(f)))
+        CollectionAssert.AreEquivalent({"doc1.txt", "doc2.txt"}, Directory.GetFiles(Path.Combine(target & "2", "docs")).Select(Function(f) Path.GetFileName(f)))
         StringAssert.Contains("Anzahl Kopierte Dokumente: 2", OpenForm(Of FProgressform).AusgabeText)
     End Sub
 

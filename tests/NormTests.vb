@@ -46,6 +46,13 @@ Public Class NormTests
     <Test>
     Public Sub EditedCellsAreSaved()
         Dim f As FNormen = OpenNormen()
+        ' a cell edited without leaving its row
+        f.dgStammdaten.CurrentCell = f.dgStammdaten.Rows(0).Cells("colHaupttext")
+        f.dgStammdaten.BeginEdit(True)
+        f.dgStammdaten.EditingControl.Text = "Neu"
+        f.dgStammdaten.CurrentCell = f.dgStammdaten.Rows(0).Cells("colTextTeil")
+        f.cmdSave.PerformClick()
+        Assert.AreEqual("Neu", Query("select haupttext from T_DOC_NORM where norm = 'A 2050'").Rows(0)(0))
         Dim row As DataGridViewRow = f.dgStammdaten.Rows(0)
         row.Cells("colCode").Value = "Z"
         row.Cells("colAusgabedatum").Value = New Date(2021, 5, 4)

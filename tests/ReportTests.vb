@@ -53,7 +53,7 @@ Public Class ReportTests
     Public Sub UploadsInAPeriod()
         Documents()
         Sql("update ixDoc set crdat = @p0 where id = 7", New Date(2026, 10, 5, 9, 30, 0))
-        Dim listed As New List(Of String)
+        Dim listed As New List(Of String), wholeDays As New List(Of String)
         Dim report As TORTERIO.BLL.DRARALIO.FReports = Nothing
         OnDialog(Of FReportZeitraum)(
             Sub(f)
@@ -63,10 +63,15 @@ Public Class ReportTests
                 listed.AddRange(f.dgStammdaten.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colDokument").Value & "|" & r.Cells("colUploadUser").Value)))
                 f.cmdPrint.PerformClick()
                 report = OpenForm(Of TORTERIO.BLL.DRARALIO.FReports)()
+                ' whole days, whatever the pickers' time of day
+                f.dtpVon.Value = New Date(2026, 10, 5, 12, 0, 0)
+                f.dtpBis.Value = New Date(2026, 12, 1, 9, 0, 0)
+                wholeDays.AddRange(f.dgStammdaten.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colDokument").Value)))
             End Sub)
         Uc.cmnReportZeitraumUpload.PerformClick()
         CollectionAssert.AreEqual({"Wartungsvertrag|Anna Tester"}, listed)
         Assert.AreEqual("Zeitraum des Dokumentenuploads", report.SelectedReport)
         StringAssert.StartsWith("01.11.2026", report.SQLParameters("@vonDate").ToString)
+        CollectionAssert.AreEquivalent({"Wartungsvertrag", "Prüfbericht"}, wholeDays)
     End Sub
 End Class
