@@ -158,7 +158,7 @@ Public Class DBlayer
             strQuery += "left join T_DOC_CAT cat on cat.CategoryID = wcat.CategoryID" & vbNewLine
 
             ' KategorieID is an Integer, so the quoted value holds only digits.
-            strQuery += " where wcat.categoryid='" & CStr(KategorieID) & "'" & vbNewLine
+            strQuery += " where wcat.categoryid='" & KategorieID & "'" & vbNewLine
             strQuery += "order by word" & vbNewLine
 
             Dim dt As DataTable = ds.RunQuery(strQuery)
@@ -406,7 +406,7 @@ Public Class DBlayer
                     ' of the properties listed in liegids.
                     If dr("providedname").ToString = "Personaldatenverwaltung" Then
                         Dim secAccessBlocked = True
-                        Dim arrstrLiegID As String() = dr("liegids").ToString.TrimEnd(CChar(",")).Split(CChar(",")) 'Arrayliegids
+                        Dim arrstrLiegID As String() = dr("liegids").ToString.TrimEnd(","c).Split(","c)
                         For Each LiegID In arrstrLiegID
                             Dim prvLiegProject As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(
                                             "Personaldatenverwaltung", LiegID)
@@ -477,8 +477,6 @@ Public Class DBlayer
 
     Public Shared Sub UploadDokument(dr As DataRow, plugin As PlugInManager, ByVal ds As TORTERIODataSource, SourceFile As String)
         Try
-            Dim intUserID As Integer = PlugInManager.Instance.SecurityProvider.CurrentUser.ID
-
             Dim itemDoc As TORTERIO.BLL.Documents.Document = TORTERIO.BLL.FMDocuments.SelectDocument(ds, CInt(dr("id")))
             itemDoc.SourceFile = SourceFile
             itemDoc.DataType = TORTERIO.BLL.Documents.DocumentHelper.DocumentDataType.File
@@ -523,7 +521,7 @@ Public Class DBlayer
         Try
             Dim strQuery As String
 
-            strQuery = "delete from t_doc_Norm where autoid=" & CStr(NormAutoid)
+            strQuery = "delete from t_doc_Norm where autoid=" & NormAutoid
 
             ds.ExcecuteNonQuery(strQuery)
             ' Returns False after showing a message when the delete fails.

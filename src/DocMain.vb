@@ -198,8 +198,8 @@ Public Class DocMain
             ' its display index. If an exception occurs part way through, the columns already
             ' written stay saved.
             For Each column As DataGridViewColumn In m_UcDocControl.dgDokumente.Columns
-                FMWPFLayer.SaveListenansicht(m_ds, "Dokumentenmanagement", "Uebersicht", TORTERIO.BLL.DRARALIO.DRARALIOSecurityProvider.CurrentUser.ID, column.Name.ToString, "Width", CType(column.Width, String))
-                FMWPFLayer.SaveListenansicht(m_ds, "Dokumentenmanagement", "Uebersicht", TORTERIO.BLL.DRARALIO.DRARALIOSecurityProvider.CurrentUser.ID, column.Name.ToString, "Index", CType(column.DisplayIndex, String))
+                FMWPFLayer.SaveListenansicht(m_ds, "Dokumentenmanagement", "Uebersicht", TORTERIO.BLL.DRARALIO.DRARALIOSecurityProvider.CurrentUser.ID, column.Name, "Width", CType(column.Width, String))
+                FMWPFLayer.SaveListenansicht(m_ds, "Dokumentenmanagement", "Uebersicht", TORTERIO.BLL.DRARALIO.DRARALIOSecurityProvider.CurrentUser.ID, column.Name, "Index", CType(column.DisplayIndex, String))
             Next
             MsgBox("Speichern der Ansichtseinstellungen erfolgreich", MsgBoxStyle.Information)
         Catch ex As Exception

@@ -57,7 +57,6 @@ Public Class FDocumentBackup
         Try
             Dim log As String = ""
 
-            Dim ziellaufwerk As String = ""
             Dim zielpfad As String = tbPfad.Text
             Dim zieldatei As String = ""
             Dim zaehlerExport As Integer = 0
@@ -81,7 +80,7 @@ Public Class FDocumentBackup
             For Each dr As DataRow In dt.Rows
                 counter += 1
                 If chkAnzahl.Checked = True Then
-                    If counter > CDbl(nupdown.Value.ToString) Then
+                    If counter > nupdown.Value Then
                         Exit For
                     End If
                 End If

@@ -62,7 +62,7 @@ Public Class FImportNormen
                 row("dateiname") = System.IO.Path.GetFileName(z)
                 ' This column holds the full file path, not the folder. The import uses it as the
                 ' source file.
-                row("ordner") = z.ToString
+                row("ordner") = z
                 ' Every listed file starts ticked.
                 row("check") = True
                 dt.Rows.Add(row)
@@ -102,8 +102,6 @@ Public Class FImportNormen
                     ' standards records by that name alone.
                     myDoc.DestFile = Path.Combine(dest, Path.GetFileName(myDoc.SourceFile))
                     myDoc.Bezeichnung = CType(r.Cells("colFilename").Value, String)
-
-                    Dim user As Integer = PlugInManager.Instance.SecurityProvider.CurrentUser.ID
 
                     Dim docID As Integer = FMDocuments.InsertDocument(m_ds, myDoc, DRARALIOSecurityProvider.CurrentUser.ID)
 

@@ -51,8 +51,7 @@ Public Class FVerwDokAuswahl
             sql += ",ext.FirmenID,ext.Schlagwoerter2,ixdoc.name as dateiname" & vbNewLine
             sql += "from t_doc_ext ext " & vbNewLine
             sql += "inner join ixDoc on ixDoc.id = ext.DocID" & vbNewLine
-            ' CategoryID 15 and WID 13 must match the CategoryID and WID values in
-            ' cmdZuweisen_Click.
+            ' Maintenance contracts: category 15, word 13.
             sql += "where ext.CategoryID=15" & vbNewLine
             sql += "and ext.WID = 13" & vbNewLine
             m_dt = m_ds.RunQuery(sql)
@@ -69,8 +68,6 @@ Public Class FVerwDokAuswahl
     Private Sub cmdZuweisen_Click(sender As Object, e As EventArgs) Handles cmdZuweisen.Click
         Try
             If MsgBox("Wollen Sie die Dokumente(wartungsverträge wirklich übernehmen?", MsgBoxStyle.YesNo + vbQuestion) = vbYes Then
-                Dim CategoryID As Integer = 15
-                Dim WID As Integer = 13
                 ' Catdir is the target category: it selects the folder name, the word and category
                 ' text, and the new t_doc_ext values.
                 Dim Catdir As Integer = 1350
@@ -107,7 +104,7 @@ Public Class FVerwDokAuswahl
                             oldPath = dR("path").ToString.Substring(0, indexLastSlash)
                             TORTERIO.LogHandler.LogDebug(GetType(DocMain), "path1 " & oldPath)
                             indexLastSlash = oldPath.LastIndexOf("\")
-                            oldPath = oldPath.ToString.Substring(0, indexLastSlash)
+                            oldPath = oldPath.Substring(0, indexLastSlash)
                             TORTERIO.LogHandler.LogDebug(GetType(DocMain), "path2 " & oldPath)
                             newPath = IO.Path.Combine(oldPath, dtdir.Rows(0)("catdir").ToString)
                             TORTERIO.LogHandler.LogDebug(GetType(DocMain), "neuer pfad " & newPath)

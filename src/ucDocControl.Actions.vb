@@ -74,9 +74,7 @@ Partial Public Class ucDocControl
 
                 Dim obj As String() = {"000000-000-000"}
 
-                Dim _reportsPath As String = PlugInLib.PlugInManager.ReportsPath
-
-                Dim rep As New FReports(_reportsPath, "DokManagementDirekt", obj, m_ds.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.TransparentPictureBox, EnumReportAusgabe.Anzeigen)
+                Dim rep As New FReports(PlugInLib.PlugInManager.ReportsPath, "DokManagementDirekt", obj, m_ds.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.TransparentPictureBox, EnumReportAusgabe.Anzeigen)
                 rep.Filter = FReports.FilterScope.Blg
                 rep.SQLParameters.Add("@id", CStr(fA2.AuswahlID))
                 rep.SelectedReport = "Welche Dokumente hat die Person hochgeladen"
@@ -114,9 +112,8 @@ Partial Public Class ucDocControl
     Private Sub cmdAddDok_Click(sender As Object, e As EventArgs) Handles cmdAddDok.Click
         Try
             'new Document
-            Dim dsr As DialogResult = System.Windows.Forms.DialogResult.Abort
-            Dim fAdd As New FDocAdd(m_ds, TORTERIO.PlugInLib.PlugInManager.Instance.SecurityProvider.CurrentUser, CStr(1755), CStr(10), CStr(1))
-            dsr = fAdd.ShowDialog
+            Dim fAdd As New FDocAdd(m_ds, TORTERIO.PlugInLib.PlugInManager.Instance.SecurityProvider.CurrentUser, "1755", "10", "1")
+            fAdd.ShowDialog()
         Catch ex As Exception
             LogHandler.ShowError(GetType(ucDocControl), "Fehler beim Hinzufügen " & vbNewLine & ex.Message, ex)
         End Try
@@ -283,7 +280,7 @@ Partial Public Class ucDocControl
                     o.SetFileDropList(s)
                     ' DoDragDrop blocks until the drop ends, so the temporary files below are
                     ' deleted only after the target has taken them.
-                    Dim dde As DragDropEffects = dgDokumente.DoDragDrop(o, DragDropEffects.All)
+                    dgDokumente.DoDragDrop(o, DragDropEffects.All)
 
                     'Cleanup
                     For Each doc As Document In docs
@@ -361,11 +358,7 @@ Partial Public Class ucDocControl
 
         _pop.Close()
 
-        Dim _AnzahlFehler As Integer = FehlerCounter
-
-        Dim _text As String = "Bei " & _AnzahlFehler & " Bildern ist ein Fehler beim Auslesen der Daten aufgetreten."
-
-        MsgBox(_text, MsgBoxStyle.Information, "Information")
+        MsgBox("Bei " & FehlerCounter & " Bildern ist ein Fehler beim Auslesen der Daten aufgetreten.", MsgBoxStyle.Information, "Information")
     End Sub
 
     Private Sub FotosInDbSchreibenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FotosInDbSchreibenToolStripMenuItem.Click
@@ -412,10 +405,10 @@ Partial Public Class ucDocControl
             isDateFilterActive = True
         Else
             ' Desired date range
-            Dim startDate As Date = D1.Value.Date ' Your start date
-            Dim endDate As Date = D2.Value.Date   ' Your end date
+            Dim startDate As Date = D1.Value.Date
+            Dim endDate As Date = D2.Value.Date
 
-            For Each dataTableRow As DataRow In dgDokumente.DataSource.Rows
+            For Each dataTableRow As DataRow In table.Rows
                 ' Filter rows based on the date
                 If ConvertStringToDate(dataTableRow("Datum_Beginn").ToString()).Date >= startDate AndAlso ConvertStringToDate(dataTableRow("Datum_Beginn").ToString()).Date <= endDate Then
                     search.ImportRow(dataTableRow)

@@ -87,7 +87,7 @@ Partial Public Class ucDocControl
                 ' ZusaetzlicheIDs must hold "resourceID-ObjektcatID", e.g. "1350-7" gives
                 ' resourceID 1350 and ObjektcatID 7. With no dash, ar(1) throws and the error
                 ' dialog is shown.
-                Dim ar As String() = ZusaetzlicheIDs.ToString.Split(CType("-", Char))
+                Dim ar As String() = ZusaetzlicheIDs.Split("-"c)
                 Dim resourceID, ObjektcatID As Integer
                 resourceID = CType(ar(0), Integer)
                 ObjektcatID = CType(ar(1), Integer)
@@ -244,7 +244,6 @@ Partial Public Class ucDocControl
     End Sub
     Private Sub LoadTree()
         Try
-            Dim start = Now
             'Für das DocMan den Karteireiter 1 füllen
             If m_ModulnamenBerechtigung <> String.Empty Then
                 Dim dt = GetDokumentenKategorien(m_ds, m_ModulnamenBerechtigung, False)
@@ -292,7 +291,6 @@ Partial Public Class ucDocControl
                     trv1.Nodes(0).Nodes.Add(kategorieNode)
                 Next
                 trv1.Nodes(0).Expand()
-                Dim timeAfter = Now
                 'Den Baum aufräumen
                 Dim lista = New ArrayList()
                 ' Categories that ended up with no word nodes are collected here and removed after
@@ -308,10 +306,6 @@ Partial Public Class ucDocControl
                 For Each node As TreeNode In lista
                     node.Remove()
                 Next
-
-                Dim stop_ As DateTime = Now
-                Dim dauer = stop_ - start
-                Dim info As String = ""
             End If
 
         Catch ex As Exception
@@ -401,7 +395,6 @@ Partial Public Class ucDocControl
                 trvLieg.Nodes(0).Nodes.Add(trvKnotenObjekttyp)
             Next
             trvLieg.Nodes(0).Expand()
-            Dim timeAfter = Now
         Catch ex As Exception
             LogHandler.ShowError(GetType(DocMain), "Fehler beim Laden der Dokumente(Liegenschaft) " & ex.Message, ex)
         End Try
@@ -436,7 +429,7 @@ Partial Public Class ucDocControl
                 ' The placeholder check makes loading happen only on the first expand; once it is
                 ' removed, later expands skip this block. Every object node gets the placeholder,
                 ' so Nodes(0) exists on that first expand.
-                If e.Node.Nodes(0).Tag.[GetType]().FullName = "System.String" AndAlso e.Node.Nodes(0).Tag = "dummy" Then
+                If TypeOf e.Node.Nodes(0).Tag Is String AndAlso e.Node.Nodes(0).Tag = "dummy" Then
                     'Platzhalterknoten entfernen
                     e.Node.Nodes(0).Remove()
                     ' The Tag here is the object row, which also carries liegid.
@@ -459,7 +452,6 @@ Partial Public Class ucDocControl
                         trvKnotenKategorie.Tag = row1
 
                         Dim strSQL As String = ""
-                        strSQL = ""
                         strSQL += "select distinct ext.wid,wcat.word,ext.categoryid from T_DOC_EXT  ext" & vbNewLine
                         strSQL += "left join T_DOC_WORDTOCAT wcat on ext.WID = wcat.WID and ext.CategoryID = wcat.CategoryID" & vbNewLine
                         ' Single quotes are doubled so the id stays inside the SQL string literal;

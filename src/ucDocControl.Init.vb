@@ -154,10 +154,10 @@ Partial Public Class ucDocControl
                     ' Only the "bezeichnung" field becomes a link column, named colDocName. All
                     ' other columns are named "col" plus the field name.
                     If teile(1) = "bezeichnung" Then
-                        TORTERIO.BLL.FMCommon.AddLinkColumnToDG(dgDokumente, "colDocName", teile(0), teile(1), CInt(teile(2).ToString()), DataGridViewAutoSizeColumnsMode.None, False, True)
+                        TORTERIO.BLL.FMCommon.AddLinkColumnToDG(dgDokumente, "colDocName", teile(0), teile(1), CInt(teile(2)), DataGridViewAutoSizeColumnsMode.None, False, True)
                         dgDokumente.Columns("colDocName").SortMode = DataGridViewColumnSortMode.Automatic
                     Else
-                        TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgDokumente, "col" & teile(1), teile(0), teile(1), 10, CInt(teile(2).ToString()), DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                        TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgDokumente, "col" & teile(1), teile(0), teile(1), 10, CInt(teile(2)), DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                     End If
                 End If
             Next

@@ -439,10 +439,7 @@ Partial Public Class ucDocControl
 
         Try
 
-            Dim immobilienguid As String = ""
-            Dim selImmoguids0 As String() = {"000000-000-000"}
-
-            Dim datum As String = ""
+            Dim selImmoguids As String() = {"000000-000-000"}
 
             Dim docs As String = ""
 
@@ -463,7 +460,7 @@ Partial Public Class ucDocControl
 
                 Dim dir As String = TORTERIO.PlugInLib.PlugInManager.ReportsPath
 
-                Dim r As New FReports(dir, "DokManagement", selImmoguids0, m_ds.Connection, datum, DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Bildschirm)
+                Dim r As New FReports(dir, "DokManagement", selImmoguids, m_ds.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Bildschirm)
                 ' The report is limited by the document IDs, not by property.
                 r.Filter = FReports.FilterScope.Document
                 AddHandler r.FormClosing, AddressOf ReportFormClosing

@@ -198,8 +198,6 @@ Partial Public Class ucDocControl
             If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
                 dRow = CType(Me.dgDokumente.Rows(e.RowIndex).DataBoundItem, DataRowView)
                 If Me.dgDokumente.Columns(e.ColumnIndex).Name = "colDocName" Then
-                    Dim rkvIdStr As String = ""
-
                     Documents.DocumentHelper.OpenDocument(dRow("docid"), m_ds)
 
                 ElseIf Me.dgDokumente.Columns(e.ColumnIndex).Name = "colEdit" Then
@@ -259,7 +257,6 @@ Partial Public Class ucDocControl
                         If diDict.Count > 0 Then
                             Dim oRow As DataRow
                             For Each de As KeyValuePair(Of Integer, DataRow) In diDict
-                                oRow = dtDok.NewRow
                                 oRow = de.Value
                                 ' The row belongs to dT, so ImportRow copies it into dtDok instead
                                 ' of adding it directly.
