@@ -227,7 +227,7 @@ Public Class DBlayer
             Next
 
             Dim dtLieg As DataTable = Nothing
-            Dim dtHEnti As DataTable = Nothing
+            Dim dtHid As DataTable = Nothing
             Dim strSubQuery As String = ""
 
             ' This query covers documents not stored under a hid and only runs when
@@ -358,7 +358,7 @@ Public Class DBlayer
                 If Dokumentenart <> String.Empty AndAlso Not Dokumentenart.ToLower = "bitte wählen" Then
                     strSubQuery += " and ext.schlagwoerter2 like '%" & SqlText(Dokumentenart) & ";%'" & vbNewLine
                 End If
-                dtHEnti = ds.RunQueryTimeOut(strSubQuery, 180)
+                dtHid = ds.RunQueryTimeOut(strSubQuery, 180)
             End If
             Dim dt As DataTable = Nothing 'Globale Tabelle
             'Beide Tabellen mergen
@@ -367,11 +367,11 @@ Public Class DBlayer
                 ' merged in. With no primary key set, Merge appends the rows.
                 dt = dtLieg
             End If
-            If dtHEnti IsNot Nothing Then
+            If dtHid IsNot Nothing Then
                 If dt Is Nothing Then
-                    dt = dtHEnti
+                    dt = dtHid
                 Else
-                    dt.Merge(dtHEnti)
+                    dt.Merge(dtHid)
                 End If
             End If
 

@@ -46,7 +46,7 @@ Public Class DocMain
     ''' This also runs from btnDocAnsichtZurücksetzen_Click to rebuild the document control after
     ''' the stored layout is deleted.
     ''' </summary>
-    Private Sub FLMain_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub DocMain_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             LoadHeader()
 
@@ -91,8 +91,8 @@ Public Class DocMain
             dtSpalten.AddNeueSpalte("colname", "Name", "name", 180, DataGridViewAutoSizeColumnMode.Fill)
             dtSpalten.AddNeueSpalte("colPnr", "PNR", "pnr", 80, DataGridViewAutoSizeColumnMode.None)
             dtSpalten.AddNeueSpalte("colUser", "Loginname", "username", 120, DataGridViewAutoSizeColumnMode.None)
-            Dim SqlLiegenschaftAuswahl As String = "select name,pnr,[user] as username,id from ixuser order by name"
-            Dim auswahlbox As New TORTERIO.BLL.FAuswahl(m_ds, "Auswahl Liegenschaft", My.Resources.alsavex_24, "Personenauswahl", SqlLiegenschaftAuswahl, dtSpalten, "id")
+            Dim SqlPersonenAuswahl As String = "select name,pnr,[user] as username,id from ixuser order by name"
+            Dim auswahlbox As New TORTERIO.BLL.FAuswahl(m_ds, "Auswahl Liegenschaft", My.Resources.alsavex_24, "Personenauswahl", SqlPersonenAuswahl, dtSpalten, "id")
             auswahlbox.StartPosition = FormStartPosition.CenterParent
             auswahlbox.ShowDialog()
             'nur wenn Auswahl bestätigt
@@ -219,9 +219,9 @@ Public Class DocMain
                 panMain.Controls.Remove(m_UcDocControl)
                 m_UcDocControl.Dispose()
             End If
-            ' FLMain_Load adds the header again.
+            ' DocMain_Load adds the header again.
             panTop.Controls.Clear()
-            FLMain_Load(Me, e)
+            DocMain_Load(Me, e)
             MsgBox("Ansicht zurücksetzen wurde erfolgreich durchgesetzt", MsgBoxStyle.Information)
         Catch ex As Exception
             LogHandler.ShowError(GetType(DocMain), "Fehler beim Zurücksetzen der Ansicht " & ControlChars.NewLine & ex.Message, ex)

@@ -47,22 +47,22 @@ Public Class FImportNormen
             Dim fSelection As New FolderBrowserDialog
             If fSelection.ShowDialog() <> DialogResult.OK Then Exit Sub
             ' Only files directly in the chosen folder are listed, not those in subfolders.
-            Dim tmp2 As String() = System.IO.Directory.GetFiles(fSelection.SelectedPath)
+            Dim dateien As String() = System.IO.Directory.GetFiles(fSelection.SelectedPath)
             Dim dt As New DataTable
             dt.Columns.Add("Dateiname")
             dt.Columns.Add("ordner")
             dt.Columns.Add("Check", GetType(Boolean))
 
-            For Each z As String In tmp2
+            For Each datei As String In dateien
                 Dim row As DataRow
 
                 row = dt.NewRow
                 ' DataTable column lookup ignores case, so "dateiname" finds the column
                 ' "Dateiname".
-                row("dateiname") = System.IO.Path.GetFileName(z)
+                row("dateiname") = System.IO.Path.GetFileName(datei)
                 ' This column holds the full file path, not the folder. The import uses it as the
                 ' source file.
-                row("ordner") = z
+                row("ordner") = datei
                 ' Every listed file starts ticked.
                 row("check") = True
                 dt.Rows.Add(row)
@@ -84,7 +84,7 @@ Public Class FImportNormen
     Private Sub cmdSave_Click(sender As System.Object, e As System.EventArgs) Handles cmdSave.Click
 
         Try
-            Dim stmis As String = ""
+            Dim nichtVorhandene As String = ""
             ' This folder is used when the setting is absent.
             Dim dest As String = PropertyService.Get(Of String)("RKVView.Dokumentenmanagement.PfadNormen", "C:\jalbetix")
 
@@ -121,23 +121,23 @@ Public Class FImportNormen
 
                         ' Example: autoid 42 gives rkv_id 'Norm-42'. The same value is written to
                         ' ixdoc below.
-                        Dim z As String = "update t_doc_ext set rkv_id='Norm-" & id & "' where docid=" & docID
-                        m_ds.ExcecuteNonQuery(z)
-                        z = "update ixdoc set rkvid='Norm-" & id & "' where  id=" & docID
-                        m_ds.ExcecuteNonQuery(z)
+                        Dim sql As String = "update t_doc_ext set rkv_id='Norm-" & id & "' where docid=" & docID
+                        m_ds.ExcecuteNonQuery(sql)
+                        sql = "update ixdoc set rkvid='Norm-" & id & "' where  id=" & docID
+                        m_ds.ExcecuteNonQuery(sql)
                     Else
 
 
                         ' The document was already inserted above, so only its link to a standards
                         ' record is missing. The list ends with a trailing comma.
-                        stmis = stmis & myDoc.DestFile & ","
+                        nichtVorhandene = nichtVorhandene & myDoc.DestFile & ","
                     End If
 
                 End If
             Next
-            Utilites.Clipboard.SetText(stmis)
+            Utilites.Clipboard.SetText(nichtVorhandene)
 
-            MsgBox("nicht vorhandene: " & stmis)
+            MsgBox("nicht vorhandene: " & nichtVorhandene)
         Catch ex As Exception
             LogHandler.ShowError(System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType, "Fehler beim Import " & ex.Message, ex)
 

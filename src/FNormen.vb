@@ -158,27 +158,27 @@ Public Class FNormen
 
                         Dim DocRoot As String = TORTERIO.PropertyService.Get(Of String)("RKVView.Dokumentenmanagement.PfadNormen", "D:\temp\uploadsNormen")
 
-                        Dim tdLRO As BLL.DRARALIO.FDoc = New BLL.DRARALIO.FDoc(m_ds, m_Pluginmanager, m_CatID, m_WID, "Norm-" & tDRV.Item("autoid"), True, DocRoot)
+                        Dim docDialog As BLL.DRARALIO.FDoc = New BLL.DRARALIO.FDoc(m_ds, m_Pluginmanager, m_CatID, m_WID, "Norm-" & tDRV.Item("autoid"), True, DocRoot)
                         ' Cleared before the dialog opens, so a cancelled dialog leaves Nothing
                         ' and no update runs.
-                        tdLRO.UploadedDokument = Nothing
-                        tdLRO.DocServerPath = TORTERIO.PropertyService.Get(Of String)("RKVView.Documents.DocServerPath", "L:\RKVView_Dokumente")
-                        tdLRO.DocServerVerifyPath = TORTERIO.PropertyService.Get(Of String)("RKVView.Documents.DocServerVerifyPath", "L:\RKVView_Dokumente\Verify")
-                        tdLRO.DocServerTimeOut = TORTERIO.PropertyService.Get(Of Integer)("RKVView.Documents.Timeout", 120)
-                        tdLRO.DocServerUse = TORTERIO.PropertyService.Get(Of Boolean)("RKVView.Documents.UseDocServer", True)
+                        docDialog.UploadedDokument = Nothing
+                        docDialog.DocServerPath = TORTERIO.PropertyService.Get(Of String)("RKVView.Documents.DocServerPath", "L:\RKVView_Dokumente")
+                        docDialog.DocServerVerifyPath = TORTERIO.PropertyService.Get(Of String)("RKVView.Documents.DocServerVerifyPath", "L:\RKVView_Dokumente\Verify")
+                        docDialog.DocServerTimeOut = TORTERIO.PropertyService.Get(Of Integer)("RKVView.Documents.Timeout", 120)
+                        docDialog.DocServerUse = TORTERIO.PropertyService.Get(Of Boolean)("RKVView.Documents.UseDocServer", True)
 
-                        tdLRO.ShowDialog()
+                        docDialog.ShowDialog()
 
                         ' Read before Dispose, because the dialog object is discarded right after.
-                        Dim doci = tdLRO.UploadedDokument
-                        tdLRO.Dispose()
-                        tdLRO = Nothing
-                        If Not doci Is Nothing Then
+                        Dim uploaded = docDialog.UploadedDokument
+                        docDialog.Dispose()
+                        docDialog = Nothing
+                        If Not uploaded Is Nothing Then
 
                             ' Only the file name is stored, not the path. Quotes are doubled, e.g.
                             ' O'Neil.pdf is written as O''Neil.pdf.
-                            Dim ti As String = "update t_doc_norm set docid=" & doci.Id & ",datei='" & EscapeText(IO.Path.GetFileName(doci.DestFile)) & "' where autoid=" & tDRV.Item("autoid")
-                            m_ds.ExcecuteNonQuery(ti)
+                            Dim sql As String = "update t_doc_norm set docid=" & uploaded.Id & ",datei='" & EscapeText(IO.Path.GetFileName(uploaded.DestFile)) & "' where autoid=" & tDRV.Item("autoid")
+                            m_ds.ExcecuteNonQuery(sql)
                             ' Reloading shows the new link, but it also discards unsaved edits in
                             ' other rows.
                             LoadDaten()
@@ -424,9 +424,9 @@ Public Class FNormen
 
     Private Sub cmnuImportNormenPVA_Click(sender As Object, e As EventArgs) Handles cmnuImportNormenPVA.Click
         Try
-            Dim tFImportNorme As New FImportNormen(m_ds)
-            tFImportNorme.Icon = TORTERIO.BLL.FMCommon.convBMPtoICO(My.Resources.PlugInIcon, My.Resources.PlugInIcon.Size)
-            tFImportNorme.ShowDialog()
+            Dim importDialog As New FImportNormen(m_ds)
+            importDialog.Icon = TORTERIO.BLL.FMCommon.convBMPtoICO(My.Resources.PlugInIcon, My.Resources.PlugInIcon.Size)
+            importDialog.ShowDialog()
 
         Catch ex As Exception
             TORTERIO.LogHandler.ShowError(GetType(FNormen), " " & ex.Message, ex)

@@ -54,29 +54,29 @@ Partial Public Class ucDocControl
 
     Private Sub cmnReportPersDoku_Click(sender As Object, e As EventArgs) Handles cmnReportPersDoku.Click
         Try
-            Dim dtw As New dtSpalten()
-            With dtw
+            Dim spalten As New dtSpalten()
+            With spalten
                 .AddNeueSpalte("colname", "Name", "name", 180, DataGridViewAutoSizeColumnMode.Fill)
                 .AddNeueSpalte("colPnr", "PNR", "pnr", 80, DataGridViewAutoSizeColumnMode.None)
                 .AddNeueSpalte("colUser", "Loginname", "username", 120, DataGridViewAutoSizeColumnMode.None)
             End With
 
-            Dim strSQLn As String = "select name,pnr,[user] as username,id from ixuser order by name"
+            Dim sql As String = "select name,pnr,[user] as username,id from ixuser order by name"
 
-            Dim fA2 As New FAuswahl(m_ds, "Auswahl Liegenschaft", My.Resources.alsavex_24, "Personenauswahl", strSQLn, dtw, "id")
+            Dim auswahl As New FAuswahl(m_ds, "Auswahl Liegenschaft", My.Resources.alsavex_24, "Personenauswahl", sql, spalten, "id")
 
-            fA2.StartPosition = FormStartPosition.CenterParent
-            fA2.ShowDialog()
+            auswahl.StartPosition = FormStartPosition.CenterParent
+            auswahl.ShowDialog()
 
             ' The report opens only when a person was chosen, and that id is passed as the @id
             ' parameter.
-            If fA2.AuswahlID <> Nothing Then
+            If auswahl.AuswahlID <> Nothing Then
 
-                Dim obj As String() = {"000000-000-000"}
+                Dim selImmoguids As String() = {"000000-000-000"}
 
-                Dim rep As New FReports(PlugInLib.PlugInManager.ReportsPath, "DokManagementDirekt", obj, m_ds.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.TransparentPictureBox, EnumReportAusgabe.Anzeigen)
+                Dim rep As New FReports(PlugInLib.PlugInManager.ReportsPath, "DokManagementDirekt", selImmoguids, m_ds.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.TransparentPictureBox, EnumReportAusgabe.Anzeigen)
                 rep.Filter = FReports.FilterScope.Blg
-                rep.SQLParameters.Add("@id", CStr(fA2.AuswahlID))
+                rep.SQLParameters.Add("@id", CStr(auswahl.AuswahlID))
                 rep.SelectedReport = "Welche Dokumente hat die Person hochgeladen"
                 rep.SelectReportEnabled = False
 
@@ -85,7 +85,7 @@ Partial Public Class ucDocControl
             Else
                 MsgBox("Keine Person ausgewählt", MsgBoxStyle.Information)
             End If
-            fA2.Dispose()
+            auswahl.Dispose()
 
         Catch ex As Exception
             LogHandler.ShowError(GetType(DocMain), "Fehler beim Bericht " & ex.Message, ex)
@@ -397,16 +397,16 @@ Partial Public Class ucDocControl
         ' rows.
         Dim search = table.Clone
 
-        If Not isDateFilterActive Then
+        If Not isDateFilterOff Then
             LoadDaten()
 
-            ' Set the button's BackColor to indicate that the date filter is active
+            ' Set the button's BackColor to indicate that the date filter is off
             fDate.BackColor = Color.FromArgb(255, 128, 128)
-            isDateFilterActive = True
+            isDateFilterOff = True
         Else
             ' Desired date range
-            Dim startDate As Date = D1.Value.Date
-            Dim endDate As Date = D2.Value.Date
+            Dim startDate As Date = dtpVon.Value.Date
+            Dim endDate As Date = dtpBis.Value.Date
 
             For Each dataTableRow As DataRow In table.Rows
                 ' Filter rows based on the date
@@ -421,9 +421,9 @@ Partial Public Class ucDocControl
             ' Set the filtered and sorted data back to the DataGridView
             dgDokumente.DataSource = search
 
-            ' Set the button's BackColor to indicate that the date filter is inactive
+            ' Set the button's BackColor to indicate that the date filter is on
             fDate.BackColor = Color.FromArgb(192, 255, 192)
-            isDateFilterActive = False
+            isDateFilterOff = False
         End If
     End Sub
 

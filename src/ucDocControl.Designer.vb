@@ -96,8 +96,8 @@ Partial Class ucDocControl
         Me.cmbSchlagwort = New System.Windows.Forms.ComboBox()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.fDate = New System.Windows.Forms.Button()
-        Me.D2 = New System.Windows.Forms.DateTimePicker()
-        Me.D1 = New System.Windows.Forms.DateTimePicker()
+        Me.dtpBis = New System.Windows.Forms.DateTimePicker()
+        Me.dtpVon = New System.Windows.Forms.DateTimePicker()
         Me.hlp = New TORTERIO.BLL.TORTERIOHelpProvider()
         Me.lbZugewiesenVertrag = New System.Windows.Forms.Label()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
@@ -911,8 +911,8 @@ Partial Class ucDocControl
         Me.FlowLayoutPanel2.Controls.Add(Me.cmbSchlagwort)
         Me.FlowLayoutPanel2.Controls.Add(Me.Label5)
         Me.FlowLayoutPanel2.Controls.Add(Me.fDate)
-        Me.FlowLayoutPanel2.Controls.Add(Me.D2)
-        Me.FlowLayoutPanel2.Controls.Add(Me.D1)
+        Me.FlowLayoutPanel2.Controls.Add(Me.dtpBis)
+        Me.FlowLayoutPanel2.Controls.Add(Me.dtpVon)
         Me.FlowLayoutPanel2.FlowDirection = System.Windows.Forms.FlowDirection.RightToLeft
         Me.FlowLayoutPanel2.Location = New System.Drawing.Point(0, 35)
         Me.FlowLayoutPanel2.Margin = New System.Windows.Forms.Padding(0)
@@ -1007,21 +1007,21 @@ Partial Class ucDocControl
         Me.ToolTip1.SetToolTip(Me.fDate, "Nach Beginndatum filtern")
         Me.fDate.UseVisualStyleBackColor = False
         '
-        'D2
+        'dtpBis
         '
-        Me.D2.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.D2.Location = New System.Drawing.Point(85, 3)
-        Me.D2.Name = "D2"
-        Me.D2.Size = New System.Drawing.Size(75, 20)
-        Me.D2.TabIndex = 8
+        Me.dtpBis.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpBis.Location = New System.Drawing.Point(85, 3)
+        Me.dtpBis.Name = "dtpBis"
+        Me.dtpBis.Size = New System.Drawing.Size(75, 20)
+        Me.dtpBis.TabIndex = 8
         '
-        'D1
+        'dtpVon
         '
-        Me.D1.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.D1.Location = New System.Drawing.Point(4, 3)
-        Me.D1.Name = "D1"
-        Me.D1.Size = New System.Drawing.Size(75, 20)
-        Me.D1.TabIndex = 9
+        Me.dtpVon.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtpVon.Location = New System.Drawing.Point(4, 3)
+        Me.dtpVon.Name = "dtpVon"
+        Me.dtpVon.Size = New System.Drawing.Size(75, 20)
+        Me.dtpVon.TabIndex = 9
         '
         'lbZugewiesenVertrag
         '

@@ -56,7 +56,7 @@ Partial Public Class ucDocControl
     ''' </summary>
     Public Sub New(ds As TORTERIO.XMLStructure.TORTERIODataSource, pluginm As TORTERIO.PlugInLib.PlugInManager, EnumMod As EnumModulDocUebersicht)
         m_ReportWindows = New Dictionary(Of Guid, TORTERIO.BLL.DRARALIO.FReports)
-        isDateFilterActive = True
+        isDateFilterOff = True
         m_RowfilterTree = ""
         m_selDocuments = New List(Of Integer)
         m_ZugewieseneAutoID = 0
@@ -111,7 +111,7 @@ Partial Public Class ucDocControl
     ''' The steps run in order: grid columns must exist before LoadDaten fills the grid. Any failure
     ''' is shown to the user and not rethrown, so the control still opens.
     ''' </summary>
-    Private Sub FLMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub ucDocControl_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             LoadStruktur()
             LoadDaten()

@@ -34,8 +34,8 @@ Partial Public Class ucDocControl
     Friend WithEvents trvLieg As TORTERIO.TORTERIO_TreeView
     Friend WithEvents hlp As TORTERIO.BLL.TORTERIOHelpProvider
     Friend WithEvents fDate As System.Windows.Forms.Button
-    Friend WithEvents D2 As System.Windows.Forms.DateTimePicker
-    Friend WithEvents D1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpBis As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpVon As System.Windows.Forms.DateTimePicker
 
     Private m_ds As TORTERIODataSource
     ''' <summary>
@@ -47,10 +47,7 @@ Partial Public Class ucDocControl
     Private m_SecPolicyNorm As DRARALIOSecurityPolicy
     Private m_dt As DataTable
     Private m_PluginManager As PlugInManager
-    ''' <summary>
-    ''' This flag starts out False until code sets it.
-    ''' </summary>
-    Private isDateFilterActive As Boolean
+    Private isDateFilterOff As Boolean
 
     ''' <summary>
     ''' Public constants are copied into the assemblies that reference them. After changing a value

@@ -133,9 +133,9 @@ Public Class OverviewTests
         Uc.tbFilter.SetFiltertext = "Grundriss"
         CollectionAssert.AreEqual({"2"}, GridRows(Uc.dgDokumente, "docid"))
         Uc.tbFilter.SetFiltertext = ""
-        Assert.IsTrue({Uc.D1, Uc.D2}.All(Function(d) Uc.FlowLayoutPanel2.ClientRectangle.Contains(d.Bounds)), "Datumsauswahl sichtbar")
-        Uc.D1.Value = New Date(2026, 1, 1)
-        Uc.D2.Value = New Date(2026, 3, 31)
+        Assert.IsTrue({Uc.dtpVon, Uc.dtpBis}.All(Function(d) Uc.FlowLayoutPanel2.ClientRectangle.Contains(d.Bounds)), "Datumsauswahl sichtbar")
+        Uc.dtpVon.Value = New Date(2026, 1, 1)
+        Uc.dtpBis.Value = New Date(2026, 3, 31)
         Uc.fDate.PerformClick()
         CollectionAssert.AreEqual({"1", "3"}, GridRows(Uc.dgDokumente, "docid"))
         Uc.fDate.PerformClick()
