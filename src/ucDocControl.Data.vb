@@ -147,7 +147,7 @@ Partial Public Class ucDocControl
                 cmdVerwaltung.Enabled = False
                 ' If "colEdit" is missing, this throws into the catch and the norm button,
                 ' database option and panel layout below are never set.
-                dgDokumente.Columns("colEdit").Visible = False 'Layout 3.1
+                dgDokumente.Columns("colEdit").Visible = False
             End If
 
             ' The norm button is shown for any group level below 9999 in the separate norm policy,
@@ -458,7 +458,7 @@ Partial Public Class ucDocControl
                         ' the category id goes through CInt, so only an integer is inserted.
                         strSQL += "where LEFT(RKV_ID,6) = '" & rowlieg("liegid").ToString().Replace("'", "''") & "'" & vbNewLine
                         strSQL += "and ext.CategoryID =" & CInt(row1("categoryid")) & vbNewLine
-                        'Layout 3.2 Prozessdokumente
+                        'Prozessdokumente
                         strSQL += "union  select distinct ext.wid,wcat.word,ext.categoryid   from ixDoc " & vbNewLine
                         strSQL += "left join torterio_dox.PIDX as p on p.hid = left(ixdoc.hid,len(p.hid)) " & vbNewLine
                         strSQL += "left join t_doc_ext ext on ext.DocID = ixdoc.id" & vbNewLine

@@ -49,23 +49,12 @@ Partial Public Class ucDocControl
     Private m_PluginManager As PlugInManager
     Private isDateFilterOff As Boolean
 
-    ''' <summary>
-    ''' Public constants are copied into the assemblies that reference them. After changing a value
-    ''' here, recompile those callers too, or they keep the old string.
-    ''' </summary>
     Public Const ProvidedName As String = "Dokumentenmanagement"
     Public Const ProvidedNameNorm As String = "DokumentenmanagementNorm"
 
     Private m_RowfilterTree As String
     Private m_EnumMod As EnumModulDocUebersicht
-    ''' <summary>
-    ''' Reference fields without an initializer, such as this list and m_dt, start out as Nothing.
-    ''' They must be assigned before any member is used.
-    ''' </summary>
     Private m_selDocuments As List(Of Integer)
-    ''' <summary>
-    ''' This starts at 0 until it is assigned.
-    ''' </summary>
     Private m_ZugewieseneAutoID As Integer
     Private m_ZusaetzlicheIDs As String
     Private m_Spaltenbeschreibung As String
@@ -80,11 +69,7 @@ Partial Public Class ucDocControl
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' Try/Finally makes sure the base class is still disposed even if disposing the components
-        ' throws.
         Try
-            ' Components are disposed only on an explicit Dispose call. When a finalizer calls
-            ' this with disposing False, managed objects must not be touched.
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
