@@ -32,8 +32,8 @@ Public Class DocMain
         InitializeComponent()
         ' Add any initialization after the InitializeComponent() call.
 
-        m_SecPolicy = TORTERIO.BLL.DRARALIO.DRARALIOSecurityProvider.GetInheritedSecPolicy("Dokumentenmanagement")
-        m_SecPolicyNorm = TORTERIO.BLL.DRARALIO.DRARALIOSecurityProvider.GetInheritedSecPolicy("DokumentenmanagementNorm")
+        m_SecPolicy = TORTERIO.BLL.DRARALIO.DRARALIOSecurityProvider.GetInheritedSecPolicy(ucDocControl.ProvidedName)
+        m_SecPolicyNorm = TORTERIO.BLL.DRARALIO.DRARALIOSecurityProvider.GetInheritedSecPolicy(ucDocControl.ProvidedNameNorm)
         m_ds = XMLProject.ActiveProject.GetDataSource(My.Settings.DataSource)
         ' Subscribing in the constructor means requests can arrive before Load has built the
         ' document control. OnSessionValueChanged reports that case as a document that was not
