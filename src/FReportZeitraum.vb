@@ -98,19 +98,19 @@ Public Class FReportZeitraum
 
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
         Try
-            Dim pGuid(0) As String
-            pGuid(0) = "000000-000-000"
+            Dim selImmoguids(0) As String
+            selImmoguids(0) = "000000-000-000"
 
-            Dim Fr As New BLL.DRARALIO.FReports(PlugInLib.PlugInManager.ReportsPath, "DokManagementDirekt", pGuid, m_ds.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.ModalDialog, BLL.DRARALIO.EnumReportAusgabe.Screen)
-            Fr.Filter = BLL.DRARALIO.FReports.FilterScope.Sonderfall
+            Dim report As New BLL.DRARALIO.FReports(PlugInLib.PlugInManager.ReportsPath, "DokManagementDirekt", selImmoguids, m_ds.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, BLL.DRARALIO.ReportWindowStyle.ModalDialog, BLL.DRARALIO.EnumReportAusgabe.Screen)
+            report.Filter = BLL.DRARALIO.FReports.FilterScope.Sonderfall
             ' The report gets the pickers' values as text; its own query reads them.
-            Fr.SQLParameters.Add("@vonDate", dtpVon.Value.ToString)
-            Fr.SQLParameters.Add("@bisDate", dtpBis.Value.ToString)
-            Fr.SelectedReport = "Zeitraum des Dokumentenuploads"
+            report.SQLParameters.Add("@vonDate", dtpVon.Value.ToString)
+            report.SQLParameters.Add("@bisDate", dtpBis.Value.ToString)
+            report.SelectedReport = "Zeitraum des Dokumentenuploads"
             ' The report is fixed to "Zeitraum des Dokumentenuploads" so it cannot be switched.
-            Fr.SelectReportEnabled = False
-            Fr.Show()
-            Fr.RunReport()
+            report.SelectReportEnabled = False
+            report.Show()
+            report.RunReport()
         Catch ex As Exception
             LogHandler.ShowError(GetType(FReportZeitraum), "Fehler beim Bericht " & ex.Message, ex)
         End Try

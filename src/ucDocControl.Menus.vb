@@ -95,11 +95,11 @@ Partial Public Class ucDocControl
     End Sub
     Private Sub cmdNormen_Click(sender As Object, e As System.EventArgs) Handles cmdNormen.Click
         Try
-            Dim x As New FNormen(m_ds, m_SecPolicyNorm, m_PluginManager)
-            x.StartPosition = FormStartPosition.CenterParent
-            x.Icon = convBMPtoICO(My.Resources.PlugInIcon, My.Resources.PlugInIcon.Size)
+            Dim normenDialog As New FNormen(m_ds, m_SecPolicyNorm, m_PluginManager)
+            normenDialog.StartPosition = FormStartPosition.CenterParent
+            normenDialog.Icon = convBMPtoICO(My.Resources.PlugInIcon, My.Resources.PlugInIcon.Size)
 
-            x.ShowDialog()
+            normenDialog.ShowDialog()
         Catch ex As Exception
             ShowError(GetType(DocMain), "Fehler " & ex.Message, ex)
         End Try
@@ -203,10 +203,10 @@ Partial Public Class ucDocControl
     Private Sub cmnuDokKat_Click(sender As Object, e As System.EventArgs) Handles cmnuDokKat.Click
 
         Try
-            Dim x As New FObjektsortierung(m_ds)
-            x.StartPosition = FormStartPosition.CenterParent
-            x.Icon = convBMPtoICO(My.Resources.PlugInIcon, My.Resources.PlugInIcon.Size)
-            x.ShowDialog()
+            Dim kategorienDialog As New FObjektsortierung(m_ds)
+            kategorienDialog.StartPosition = FormStartPosition.CenterParent
+            kategorienDialog.Icon = convBMPtoICO(My.Resources.PlugInIcon, My.Resources.PlugInIcon.Size)
+            kategorienDialog.ShowDialog()
         Catch ex As Exception
 
             ShowError(GetType(DocMain), "Fehler beim Laden der Kategorien " & ex.Message, ex)
